@@ -1,0 +1,89 @@
+Option Explicit On
+
+Imports System.Math
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CheckBox20 As System.Windows.Forms.CheckBox
+    Friend WithEvents RadioButton19 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton20 As System.Windows.Forms.RadioButton
+    Friend WithEvents TextBox18 As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents RadioButton21 As System.Windows.Forms.RadioButton
+    Friend WithEvents CheckBox21 As System.Windows.Forms.CheckBox
+    Friend WithEvents TextBox19 As System.Windows.Forms.TextBox
+    Friend WithEvents RadioButton22 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents TextBox20 As System.Windows.Forms.TextBox
+    Friend WithEvents RadioButton23 As System.Windows.Forms.RadioButton
+    Friend WithEvents TextBox21 As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents TextBox22 As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox22 As System.Windows.Forms.CheckBox
+    Friend WithEvents TextBox23 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents TextBox24 As System.Windows.Forms.TextBox
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents CheckBox23 As System.Windows.Forms.CheckBox
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox25 As System.Windows.Forms.TextBox
+    Friend WithEvents RadioButton24 As System.Windows.Forms.RadioButton
+    Friend WithEvents TextBox26 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox27 As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox24 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox25 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox26 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox27 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox28 As System.Windows.Forms.CheckBox
+    Friend WithEvents RadioButton25 As System.Windows.Forms.RadioButton
+    Friend WithEvents TextBox28 As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents TextBox29 As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents TextBox30 As System.Windows.Forms.TextBox
+
+    ''' <summary>
+    ''' Steps a typed number by one key press and returns the new box text; the value is always
+    ''' clamped to min..max, even for keys that do not step it.
+    ''' </summary>
+    Public Function KeyUpDownChangeTextData(ByVal s As String, ByVal eKey As Integer, ByVal min As Double, ByVal max As Double, ByVal incS As Double, ByVal incL As Double) As String
+        Dim ss As String
+        Dim v As New Double
+        ' Only Shift on its own leaves the text untouched; Shift combined with Ctrl or Alt still
+        ' steps.
+        If Control.ModifierKeys = Keys.Shift Then
+            Return s
+        End If
+
+        ' Val reads only the leading numeric part, so empty or non-numeric text starts from 0.
+        v = Val(s)
+        If eKey = 38 Then   'key up
+            v += incS
+        ElseIf eKey = 40 Then   'key down
+            v -= incS
+        ElseIf eKey = 33 Or eKey = 39 Then  'key pageUp or right
+            v += incL
+        ElseIf eKey = 34 Or eKey = 37 Then     'key pageDown or left
+            v -= incL
+        End If
+
+        ' min is tested first, so if min exceeds max the result is max.
+        If v < min Then v = min
+        If v > max Then v = max
+
+        ' The length check keeps Mid from being called with start 0 on empty text. A trailing
+        ' point is kept so typing can continue, e.g. "2." with incS 1 and key up gives "3.".
+        If Len(s) > 0 AndAlso Mid(s, Len(s), 1) = "." Then
+            ss = Trim$(Val(v)) + "."
+        Else
+            ss = Trim$(Val(v))
+        End If
+
+        KeyUpDownChangeTextData = ss
+
+        Exit Function
+    End Function
+End Class
