@@ -2,7 +2,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Dim CltInfoTxt As String
-    Dim bStartUp As Boolean     'スタートアップ中Change系イベントを無効にする
+    Dim bStartUp As Boolean = True     'スタートアップ中Change系イベントを無効にする
     Dim bOnCalc As Boolean      'Stop中にForm１に入る場合Stopを継続するため
     Dim bTimeResume As Boolean  'Timer1_Tickの通過有無
     Dim fLastLeft As Boolean    'チェックボックス15の保存場所
@@ -19,12 +19,89 @@ Partial Public Class Form1
         Me.TextBox30.Text = KeyUpDownChangeTextData(Me.TextBox30.Text, e.KeyValue, 0.1, 10, 0.01, 0.1)
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
+    Private Sub TextBox11_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox11.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox11.Text = KeyUpDownChangeTextData(Me.TextBox11.Text, e.KeyValue, 0.1, 10, 0.1, 1)
+    End Sub
+
+    Private Sub TextBox12_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox12.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox12.Text = KeyUpDownChangeTextData(Me.TextBox12.Text, e.KeyValue, 0, 1000, 1, 10)
+    End Sub
+
+    Private Sub TextBox13_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox13.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox13.Text = KeyUpDownChangeTextData(Me.TextBox13.Text, e.KeyValue, -500, 500, 1, 10)
+    End Sub
+
+    Private Sub TextBox14_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox14.KeyUp
+        If bStartUp = True Then Exit Sub
+        ' A pause list such as "50:120" is left as typed.
+        If InStr(Me.TextBox14.Text, ":") <> 0 Then Exit Sub
+        Me.TextBox14.Text = KeyUpDownChangeTextData(Me.TextBox14.Text, e.KeyValue, 0, 100000, 1, 10)
+    End Sub
+
+    Private Sub TextBox15_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox15.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox15.Text = KeyUpDownChangeTextData(Me.TextBox15.Text, e.KeyValue, 0, 1000, 1, 10)
+    End Sub
+
+    Private Sub TextBox16_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox16.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox16.Text = KeyUpDownChangeTextData(Me.TextBox16.Text, e.KeyValue, 0, 1000, 1, 10)
+    End Sub
+
+    Private Sub TextBox17_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox17.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox17.Text = KeyUpDownChangeTextData(Me.TextBox17.Text, e.KeyValue, 0, 100000, 1, 10)
+    End Sub
+
+    Private Sub TextBox18_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox18.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox18.Text = KeyUpDownChangeTextData(Me.TextBox18.Text, e.KeyValue, 0, 1000, 1, 10)
+    End Sub
+
+    Private Sub TextBox19_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox19.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox19.Text = KeyUpDownChangeTextData(Me.TextBox19.Text, e.KeyValue, 0, 1000, 1, 10)
+    End Sub
+
+    Private Sub TextBox20_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox20.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox20.Text = KeyUpDownChangeTextData(Me.TextBox20.Text, e.KeyValue, 0, 2, 0.05, 0.1)
+    End Sub
+
+    Private Sub TextBox21_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox21.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox21.Text = KeyUpDownChangeTextData(Me.TextBox21.Text, e.KeyValue, 0, 1000, 1, 10)
+    End Sub
+
+    Private Sub TextBox25_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox25.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox25.Text = KeyUpDownChangeTextData(Me.TextBox25.Text, e.KeyValue, 1, 100000, 1, 10)
+    End Sub
+
+    Private Sub TextBox26_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox26.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox26.Text = KeyUpDownChangeTextData(Me.TextBox26.Text, e.KeyValue, 0, 10, 0.1, 1)
+    End Sub
+
+    Private Sub TextBox28_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox28.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox28.Text = KeyUpDownChangeTextData(Me.TextBox28.Text, e.KeyValue, 0.1, 100, 0.1, 1)
+    End Sub
+
+    Private Sub TextBox29_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox29.KeyUp
+        If bStartUp = True Then Exit Sub
+        Me.TextBox29.Text = KeyUpDownChangeTextData(Me.TextBox29.Text, e.KeyValue, 0.1, 100, 0.1, 1)
+    End Sub
+
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         If bStartUp = True Then Exit Sub
         button2_control()
     End Sub
 
-    Private Sub Button2_KeyUp(sender As Object, e As KeyEventArgs)
+    Private Sub Button2_KeyUp(sender As Object, e As KeyEventArgs) Handles Button2.KeyUp
         If bStartUp = True Then Exit Sub
         If e.KeyCode = Keys.F9 Or e.KeyCode = Keys.S Or e.KeyCode = Keys.P Or e.KeyCode = Keys.R Then
             button2_control()
@@ -51,7 +128,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If bStartUp = True Then Exit Sub
 
 
@@ -100,6 +177,9 @@ Partial Public Class Form1
             fLastLeft = CheckBox15.Checked              'Stopの瞬間の値を保存
             sLastTextbox14text = TextBox14.Text
             bLastCheckbox22 = CheckBox22.Checked
+            ' One step runs per tick of Timer1, every TextBox7 seconds; a blank or zero box gives the
+            ' shortest interval.
+            Timer1.Interval = Math.Max(1, CInt(Val(TextBox7.Text) * 1000))
             If CltInfoTxt = "ja" Then
                 Button1.Text = "停止"
             Else
@@ -129,7 +209,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         'タイマーイベントが開始を示した場合、フラグセット(9時付近の不具合対策）
         bTimeResume = True
     End Sub

@@ -36,6 +36,7 @@ Partial Public Class Form1
 
         QStart = Val(TextBox15.Text)
         QLen = Val(TextBox16.Text)
+        Dim ddx As Integer = Val(TextBox17.Text)
         If CheckBox17.Checked = True Then
             ' A charge window reaching past Cells is replaced by the two cells Cells - 2 and Cells
             ' - 1, so the sum at 867 stays inside the arrays.
@@ -1150,5 +1151,22 @@ exit_CH3_3:
         ' Reached on every exit, including an overflow stop and a call that never enters the loop.
         bOnCalc = False
     End Sub
+
+    ''' <summary>
+    ''' Steps held by the charge trace FZp; nothing stops a run at this count.
+    ''' </summary>
+    Const iMaxDataNo As Integer = 100000
+    Const RawFileName As String = "RawData.csv"
+
+    ''' <summary>
+    ''' Copies the screen rectangle r into a new image, for frame export.
+    ''' </summary>
+    Private Function CapterImage(ByVal r As Rectangle) As Image
+        Dim bm As New Bitmap(r.Width, r.Height)
+        Using g As Graphics = Graphics.FromImage(bm)
+            g.CopyFromScreen(r.Location, Point.Empty, r.Size)
+        End Using
+        Return bm
+    End Function
 #End Region
 End Class

@@ -11,49 +11,49 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub GroupBox2_Enter(sender As Object, e As EventArgs)
+    Private Sub GroupBox2_Enter(sender As Object, e As EventArgs) Handles GroupBox2.Enter
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton1.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub RadioButton2_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton2_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton2.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub RadioButton3_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton3_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton3.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub RadioButton4_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton4_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton4.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub RadioButton5_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton5_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton5.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub RadioButton6_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton6_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton6.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
@@ -74,55 +74,55 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox2.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub CheckBox3_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox3_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox3.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox4.CheckedChanged
         If Not bStartUp Then
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub CheckBox5_CheckedChanged(sender As Object, e As EventArgs)
-        If Not bStartUp Then
-            bStopExit = True
-            DispAndCalc1()
-        End If
-    End Sub
-
-    Private Sub CheckBox6_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox5_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox5.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub CheckBox7_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox6_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox6.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
         End If
     End Sub
 
-    Private Sub CheckBox8_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox7_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox7.CheckedChanged
+        If Not bStartUp Then
+            bStopExit = True
+            DispAndCalc1()
+        End If
+    End Sub
+
+    Private Sub CheckBox8_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox8.CheckedChanged
         If Not bStartUp Then
             bStopExit = True
             DispAndCalc1()
@@ -235,11 +235,46 @@ Partial Public Class Form1
         End If
     End Sub
 
+    ''' <summary>
+    ''' Checked, the current settings are saved as the start-up settings; unchecked, they are
+    ''' dropped.
+    ''' </summary>
+    Private Sub CheckBox23_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox23.CheckedChanged
+        If Not bStartUp Then
+            If CheckBox23.Checked Then
+                DataSave("STATUS", StatusFileName)
+            Else
+                My.Computer.FileSystem.DeleteFile(StatusFileName)
+            End If
+        End If
+    End Sub
+
+    Private Sub CheckBox24_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox24.CheckedChanged
+        If Not bStartUp Then
+            bStopExit = True
+            DispAndCalc1()
+        End If
+    End Sub
+
+    Private Sub CheckBox25_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox25.CheckedChanged
+        If Not bStartUp Then
+            bStopExit = True
+            DispAndCalc1()
+        End If
+    End Sub
+
+    Private Sub CheckBox26_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox26.CheckedChanged
+        If Not bStartUp Then
+            bStopExit = True
+            DispAndCalc1()
+        End If
+    End Sub
+
     Private Sub Label3_Click(sender As Object, e As EventArgs)
 
     End Sub
 
-    Private Sub Form1_Resize(sender As Object, e As EventArgs)
+    Private Sub Form1_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         ' A resize during a calculation is skipped, so layout and redraw do not start in the
         ' middle of one.
         If Not bStartUp AndAlso Not bOnCalc Then
@@ -280,7 +315,7 @@ Partial Public Class Form1
         Return s
     End Function
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         If Not bStartUp Then
             DataOpen("DATA", "")
             ' Redraws so the newly loaded data is displayed.

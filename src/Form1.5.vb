@@ -441,7 +441,7 @@ ErrHandle:
         bStartUp = False
 
     End Sub
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         If CltInfoTxt = "ja" Then
             ' The path is quoted so that an install folder with spaces still opens. The Japanese
             ' UI gets FDTD1_help.mht; every other language gets FDTD1_helpe.mht.
@@ -454,5 +454,27 @@ ErrHandle:
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         ' Saving is blocked while a settings load is filling the controls.
         If Not (bStartUp) Then DataSave("DATA", "")
+    End Sub
+
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+        If Not (bStartUp) Then DataSave("SETTING", "")
+    End Sub
+
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
+        If Not bStartUp Then
+            DataOpen("SETTING", "")
+            DispAndCalc1()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Shows the settings comment at Top 270, or hides it again far above the form.
+    ''' </summary>
+    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
+        If TextBox24.Top = 270 Then
+            TextBox24.Top = -1000
+        Else
+            TextBox24.Top = 270
+        End If
     End Sub
 End Class

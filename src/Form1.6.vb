@@ -223,7 +223,7 @@ Partial Public Class Form1
             If RadioButton22.Checked Then C = C & "ON" & vbCrLf Else C = C & "OFF" & vbCrLf
             C = C & "イメージY径=," & TextBox20.Text & vbCrLf
             C = C & "バネを打つ=,"
-            If RadioButton22.Checked Then C = C & "ON" & vbCrLf Else C = C & "OFF" & vbCrLf
+            If RadioButton23.Checked Then C = C & "ON" & vbCrLf Else C = C & "OFF" & vbCrLf
             C = C & "マーカ2位置=," & TextBox21.Text & vbCrLf
             C = C & "マーカ1コメント=," & TextBox22.Text & vbCrLf
             C = C & "マーカ1コメントONOFF=,"
@@ -327,6 +327,55 @@ Err1:
         g = Val(Mid$(s, 9, 3))
         b = Val(Mid$(s, 13, 3))
         C = Color.FromArgb(a, r, g, b)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the colour variables on their keys and on the picture background.
+    ''' </summary>
+    Private Sub SetColors()
+        Label10.BackColor = ColorPressureLine
+        Label11.BackColor = ColorParticleVelocityLine
+        Label12.BackColor = ColorDisplacmentLine
+        Label13.BackColor = ColorPotentialLine
+        Label15.BackColor = ColorPicBack
+        Label18.BackColor = ColorPicScale
+        PictureBox1.BackColor = ColorPicBack
+    End Sub
+
+    Private Sub Label10_Click(sender As Object, e As EventArgs) Handles Label10.Click
+        ChooseColor(ColorPressureLine)
+    End Sub
+
+    Private Sub Label11_Click(sender As Object, e As EventArgs) Handles Label11.Click
+        ChooseColor(ColorParticleVelocityLine)
+    End Sub
+
+    Private Sub Label12_Click(sender As Object, e As EventArgs) Handles Label12.Click
+        ChooseColor(ColorDisplacmentLine)
+    End Sub
+
+    Private Sub Label13_Click(sender As Object, e As EventArgs) Handles Label13.Click
+        ChooseColor(ColorPotentialLine)
+    End Sub
+
+    Private Sub Label15_Click(sender As Object, e As EventArgs) Handles Label15.Click
+        ChooseColor(ColorPicBack)
+    End Sub
+
+    Private Sub Label18_Click(sender As Object, e As EventArgs) Handles Label18.Click
+        ChooseColor(ColorPicScale)
+    End Sub
+
+    ''' <summary>
+    ''' Opens ColorDialog1 on a colour key's colour; OK stores the choice, shows it and redraws.
+    ''' </summary>
+    Private Sub ChooseColor(ByRef C As Color)
+        ColorDialog1.Color = C
+        If ColorDialog1.ShowDialog() = DialogResult.OK Then
+            C = ColorDialog1.Color
+            SetColors()
+            DispAndCalc1()
+        End If
     End Sub
 #End Region
 
@@ -518,5 +567,82 @@ Err1:
         bStartUp = True
         SetSettingData()
         bStartUp = False
+    End Sub
+
+    ''' <summary>
+    ''' Puts back the Standard values of every control a preset changes, applies the row of the
+    ''' checked preset, then redraws once.
+    ''' </summary>
+    Private Sub SetSettingData()
+        CheckBox1.Checked = True
+        CheckBox2.Checked = True
+        CheckBox3.Checked = False
+        CheckBox4.Checked = False
+        CheckBox5.Checked = False
+        CheckBox6.Checked = False
+        CheckBox15.Checked = False
+        CheckBox16.Checked = False
+        CheckBox17.Checked = False
+        CheckBox18.Checked = False
+        CheckBox20.Checked = False
+        CheckBox21.Checked = False
+        CheckBox22.Checked = False
+        CheckBox28.Checked = False
+        RadioButton1.Checked = True
+        RadioButton5.Checked = True
+        TextBox5.Text = "20"
+        TextBox11.Text = "1"
+
+        If RadioButton10.Checked Then       '正正音の衝突設定
+            CheckBox5.Checked = True
+            CheckBox3.Checked = True
+        ElseIf RadioButton11.Checked Then   '正負音の衝突設定
+            CheckBox5.Checked = True
+            CheckBox6.Checked = True
+        ElseIf RadioButton12.Checked Then   '棒を叩く設定
+            CheckBox1.Checked = False
+            TextBox5.Text = "0"
+            CheckBox15.Checked = True
+            CheckBox4.Checked = True
+            CheckBox16.Checked = True
+        ElseIf RadioButton13.Checked Then   '受信１
+            CheckBox17.Checked = True
+        ElseIf RadioButton14.Checked Then   '受信２
+            CheckBox17.Checked = True
+            CheckBox4.Checked = True
+        ElseIf RadioButton18.Checked Then   '受信３
+            CheckBox17.Checked = True
+            RadioButton6.Checked = True
+        ElseIf RadioButton15.Checked Then   '片持ち棒
+            CheckBox1.Checked = False
+            CheckBox4.Checked = True
+            CheckBox20.Checked = True
+        ElseIf RadioButton16.Checked Then
+            TextBox11.Text = "2"
+        ElseIf RadioButton19.Checked Then   'マクロ減衰
+            RadioButton3.Checked = True
+        ElseIf RadioButton20.Checked Then   '音速分散減衰
+            RadioButton4.Checked = True
+        ElseIf RadioButton21.Checked Then   'バネを縮めて放す
+            CheckBox2.Checked = False
+            CheckBox20.Checked = True
+            CheckBox21.Checked = True
+        ElseIf RadioButton22.Checked Then   '杭を打つ
+            CheckBox1.Checked = False
+            TextBox5.Text = "0"
+            CheckBox28.Checked = True
+        ElseIf RadioButton23.Checked Then   'バネを打つ
+            CheckBox1.Checked = False
+            TextBox5.Text = "0"
+            CheckBox20.Checked = True
+            CheckBox21.Checked = True
+            CheckBox22.Checked = True
+        ElseIf RadioButton25.Checked Then
+            CheckBox18.Checked = True
+        End If
+        ' The handlers are held off while a preset is set, so the marker box follows the image
+        ' box here.
+        CheckBox21.Enabled = CheckBox20.Checked
+        DispAndCalc1()
     End Sub
 End Class

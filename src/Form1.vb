@@ -45,6 +45,43 @@ Partial Public Class Form1
     Friend WithEvents Label19 As System.Windows.Forms.Label
     Friend WithEvents TextBox30 As System.Windows.Forms.TextBox
 
+    Dim StatusFileName As String = My.Application.Info.DirectoryPath & "\FDTD1_status.csv"
+
+    ''' <summary>
+    ''' Ends start-up: language, wave data arrays, colours, buttons, Timer1, then frame 0.
+    ''' </summary>
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        CltInfoTxt = System.Globalization.CultureInfo.CurrentUICulture.TwoLetterISOLanguageName
+        ReDim FExt(1000)
+        ReDim UExt(1000)
+        ColorPicBack = Color.White
+        ColorPicScale = Color.Gray
+        ColorPicLightScale = Color.LightGray
+        ColorPressureLine = Color.Red
+        ColorPotentialLine = Color.Magenta
+        ColorParticleVelocityLine = Color.Blue
+        ColorDisplacmentLine = Color.Green
+        SetColors()
+        Me.Button1.BackColor = Color.Green
+        Me.Button2.BackColor = System.Windows.Forms.Control.DefaultBackColor
+        If CltInfoTxt = "ja" Then
+            Button1.Text = "開始"
+            Button2.Text = "一旦停止"
+        Else
+            Button1.Text = "Start"
+            Button2.Text = "Pause"
+        End If
+        Me.TextBox24.Top = -1000
+        ' "Start with these settings" saved this file; the window starts with them.
+        If My.Computer.FileSystem.FileExists(StatusFileName) Then
+            CheckBox23.Checked = True
+            DataOpen("STATUS", StatusFileName)
+        End If
+        Timer1.Enabled = True
+        bStartUp = False
+        FormSizePosAdjust()
+    End Sub
+
     ''' <summary>
     ''' Steps a typed number by one key press and returns the new box text; the value is always
     ''' clamped to min..max, even for keys that do not step it.
