@@ -74,6 +74,20 @@ Partial Public Class Form1
         End If
     End Sub
 
+    Private Sub RadioButton17_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton17.CheckedChanged
+        If Not bStartUp Then
+            bStopExit = True
+            DispAndCalc1()
+        End If
+    End Sub
+
+    Private Sub RadioButton24_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton24.CheckedChanged
+        If Not bStartUp Then
+            bStopExit = True
+            DispAndCalc1()
+        End If
+    End Sub
+
     Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
         If Not bStartUp Then
             bStopExit = True

@@ -46,9 +46,11 @@ Module Ui
         Dim t As New Timer With {.Interval = 5}
         AddHandler t.Tick, Sub()
                                If f.Button1.BackColor <> Color.Red Then Exit Sub
+                               t.Stop()
                                If tick() OrElse DateTime.Now > limit Then
-                                   t.Stop()
                                    f.Button1.PerformClick()
+                               Else
+                                   t.Start()
                                End If
                            End Sub
         t.Start()
@@ -73,8 +75,21 @@ Module Ui
     Function RunTo(f As FDTD1.Form1, n As Integer) As Dictionary(Of String, Double())
         f.TextBox7.Text = "0"
         f.CheckBox26.Checked = True
+        File.Delete("RawData.csv")
         Run(f, Function() Raw().ContainsKey("F(" & n & ")"))
         Return Raw()
+    End Function
+
+    ''' <summary>The start profile: rows F(0) and U(0) of a run stopped at once.</summary>
+    Function Frame0(f As FDTD1.Form1) As (F As Double(), U As Double())
+        Dim rows = RunTo(f, 0)
+        Return (rows("F(0)"), rows("U(0)"))
+    End Function
+
+    ''' <summary>The rows y of the picture's column x drawn in colour c.</summary>
+    Function Ys(f As FDTD1.Form1, x As Single, c As Color) As List(Of Integer)
+        Dim bm = CType(f.PictureBox1.Image, Bitmap)
+        Return Enumerable.Range(0, bm.Height).Where(Function(y) bm.GetPixel(CInt(x), y).ToArgb() = c.ToArgb()).ToList()
     End Function
 
     ''' <summary>
