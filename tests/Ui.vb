@@ -37,6 +37,11 @@ Module Ui
         GetType(Control).GetMethod("OnKeyUp", Hidden).Invoke(c, {New KeyEventArgs(key)})
     End Sub
 
+    ''' <summary>Raises Click on a control, as a mouse click there would.</summary>
+    Sub Click(c As Control)
+        GetType(Control).GetMethod("OnClick", Hidden).Invoke(c, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>
     ''' Presses Start, then on every tick of a test timer asks tick whether the run is done; once it
     ''' is (or after 60 s), presses Stop. Returns when the run has ended.
