@@ -114,7 +114,6 @@ Partial Public Class Form1
         Else
             g.Clear(ColorPicBack)
         End If
-        g.Clear(ColorPicBack)
         Dim S20, S30, S40, S50, S60 As Single
         Dim Tl, GFFy, Bb, Dd, Ll As Single
         Dim dp As Double
@@ -478,11 +477,11 @@ Partial Public Class Form1
         End If
         If CheckBox7.Checked = True And CheckBox8.Checked = False Then 'F->F反転
             ' Ascending order reads FM1(i + 1) before it is overwritten, so the pressure profile
-            ' moves one cell left and flips sign. FM1(Cells) keeps its old value.
+            ' moves one cell left and flips sign. The freed FM1(Cells) is cleared.
             For i = 0 To Cells - 1
                 FM1(i) = -FM1(i + 1)
             Next
-            FM1(0) = 0
+            FM1(Cells) = 0
         End If
         If CheckBox8.Checked = True And CheckBox7.Checked = False Then 'U->U反転
             ' Must run downward so UMZ(i - 1) is still the unshifted value when it is read. An
@@ -623,6 +622,7 @@ Partial Public Class Form1
                         ' Frames are named with a four-digit step count, e.g. step 7 gives
                         ' "dt0007.Jpg" after AnimeFileName.
                         img.Save(fn2, ImageFormat.Jpeg)
+                        img.Dispose()
                     Catch ex As Exception
 
                     End Try
@@ -870,15 +870,15 @@ Partial Public Class Form1
                     g.DrawLine(GLineWhite1, GGx, Ll, Bb, Dd)
                     If CheckBox21.Checked = True Then
                         Band1 = Val(TextBox19.Text)
-                        ' Beam half-height is S60·(Acel + 0.2·pressure), mirrored about S50. Each
-                        ' point is also shifted sideways by Acel2·FZ cells. For example, Acel =
-                        ' 0.5 and pressure 1 give 0.7·|S60|.
-                        GFFy = S60 * (Acel + FM1(Band1) * Band2)
-                        GGy = -GFFy
-                        GFFy = GFFy + S50
-                        GGy = GGy + S50
                         'グラフポイントの表示（縦線）
                         If Band1 < Cells Then     '縦線
+                            ' Beam half-height is S60·(Acel + 0.2·pressure), mirrored about S50.
+                            ' Each point is also shifted sideways by Acel2·FZ cells. For example,
+                            ' Acel = 0.5 and pressure 1 give 0.7·|S60|.
+                            GFFy = S60 * (Acel + FM1(Band1) * Band2)
+                            GGy = -GFFy
+                            GFFy = GFFy + S50
+                            GGy = GGy + S50
                             GGx = S40 + Tl * (Band1) : Bb = GGx
                             g.DrawLine(GLineWhite1, GGx, Ll, Bb, Dd)
                             GGx = (S40 + Tl * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
@@ -888,11 +888,11 @@ Partial Public Class Form1
                             End If
                         End If
                         Band1 = Val(TextBox21.Text)
-                        GFFy = S60 * (Acel + FM1(Band1) * Band2)
-                        GGy = -GFFy
-                        GFFy = GFFy + S50
-                        GGy = GGy + S50
                         If Band1 > 0 And Band1 < Cells Then     '縦線
+                            GFFy = S60 * (Acel + FM1(Band1) * Band2)
+                            GGy = -GFFy
+                            GFFy = GFFy + S50
+                            GGy = GGy + S50
                             GGx = S40 + Tl * (Band1) : Bb = GGx
                             g.DrawLine(GLineWhite1, GGx, Ll, Bb, Dd)
                             GGx = (S40 + Tl * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
@@ -1031,8 +1031,8 @@ Partial Public Class Form1
                 End If
                 If RadioButton4.Checked = True Then
                     If CheckBox27.Checked = True Then
-                        ' Spreads from copies of the pre-step fields. The centre cell is set to 1
-                        ' - 2·Source of its old value. Cells one away receive 0.7·Source and cells
+                        ' Spreads from copies of the pre-step fields. The centre cell keeps 1 -
+                        ' 2·Source of its old value. Cells one away receive 0.7·Source and cells
                         ' two away 0.3·Source. A Source above 0.5 makes the centre share negative.
                         Array.Copy(UMZ, 0, Constr1, 0, Cells + 1) 'UMZ⇒Constr1
                         Array.Copy(FM1, 0, Constr1f, 0, Cells + 1) 'FM1⇒Constr1f
@@ -1058,47 +1058,47 @@ Partial Public Class Form1
                                 UMZ(0) += 0.7 * Source * Constr1(1)
                                 UMZ(2) += 0.7 * Source * Constr1(1)
                                 UMZ(3) += 0.3 * Source * Constr1(1)
-                                UMZ(1) = (1 - 2 * Source) * Constr1(1)
+                                UMZ(1) += (1 - 2 * Source) * Constr1(1)
                                 FM1(1) += 0.3 * Source * Constr1f(1)
                                 FM1(0) += 0.7 * Source * Constr1f(1)
                                 FM1(2) += 0.7 * Source * Constr1f(1)
                                 FM1(3) += 0.3 * Source * Constr1f(1)
-                                FM1(1) = (1 - 2 * Source) * Constr1f(1)
+                                FM1(1) += (1 - 2 * Source) * Constr1f(1)
 
                             ElseIf i = Cells - 1 Then
                                 UMZ(Cells - 3) += 0.3 * Source * Constr1(Cells - 1)
                                 UMZ(Cells - 2) += 0.7 * Source * Constr1(Cells - 1)
                                 UMZ(Cells) += 0.7 * Source * Constr1(Cells - 1)
                                 UMZ(Cells - 1) += 0.3 * Source * Constr1(Cells - 1)
-                                UMZ(Cells - 1) = (1 - 2 * Source) * Constr1(Cells - 1)
+                                UMZ(Cells - 1) += (1 - 2 * Source) * Constr1(Cells - 1)
                                 FM1(Cells - 3) += 0.3 * Source * Constr1f(Cells - 1)
                                 FM1(Cells - 2) += 0.7 * Source * Constr1f(Cells - 1)
                                 FM1(Cells) += 0.7 * Source * Constr1f(Cells - 1)
                                 FM1(Cells - 1) += 0.3 * Source * Constr1f(Cells - 1)
-                                FM1(Cells - 1) = (1 - 2 * Source) * Constr1f(Cells - 1)
+                                FM1(Cells - 1) += (1 - 2 * Source) * Constr1f(Cells - 1)
 
                             ElseIf i = Cells Then
                                 UMZ(Cells - 2) += 0.3 * Source * Constr1(Cells)
                                 UMZ(Cells - 1) += 0.7 * Source * Constr1(Cells)
                                 UMZ(Cells - 1) += 0.7 * Source * Constr1(Cells)
                                 UMZ(Cells - 2) += 0.3 * Source * Constr1(Cells)
-                                UMZ(Cells) = (1 - 2 * Source) * Constr1(Cells)
+                                UMZ(Cells) += (1 - 2 * Source) * Constr1(Cells)
                                 FM1(Cells - 2) += 0.3 * Source * Constr1f(Cells)
                                 FM1(Cells - 1) += 0.7 * Source * Constr1f(Cells)
                                 FM1(Cells - 1) += 0.7 * Source * Constr1f(Cells)
                                 FM1(Cells - 2) += 0.3 * Source * Constr1f(Cells)
-                                FM1(Cells) = (1 - 2 * Source) * Constr1f(Cells)
+                                FM1(Cells) += (1 - 2 * Source) * Constr1f(Cells)
                             Else
                                 UMZ(i - 2) += 0.3 * Source * Constr1(i)
                                 UMZ(i - 1) += 0.7 * Source * Constr1(i)
                                 UMZ(i + 1) += 0.7 * Source * Constr1(i)
                                 UMZ(i + 2) += 0.3 * Source * Constr1(i)
-                                UMZ(i) = (1 - 2 * Source) * Constr1(i)
+                                UMZ(i) += (1 - 2 * Source) * Constr1(i)
                                 FM1(i - 2) += 0.3 * Source * Constr1f(i)
                                 FM1(i - 1) += 0.7 * Source * Constr1f(i)
                                 FM1(i + 1) += 0.7 * Source * Constr1f(i)
                                 FM1(i + 2) += 0.3 * Source * Constr1f(i)
-                                FM1(i) = (1 - 2 * Source) * Constr1f(i)
+                                FM1(i) += (1 - 2 * Source) * Constr1f(i)
                             End If
                         Next
                     Else

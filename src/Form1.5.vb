@@ -62,18 +62,18 @@ Partial Public Class Form1
             ' Show Dialog
 
             If objOpenFileDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-                ' The comparison is case-sensitive, so a file ending in ".CSV" is refused.
-                If System.IO.Path.GetExtension(objOpenFileDialog.FileName) = ".csv" Then
+                If LCase(System.IO.Path.GetExtension(objOpenFileDialog.FileName)) = ".csv" Then
                     sfiledatapath = objOpenFileDialog.FileName
                 Else
                     MsgBox("Please Select data file", , "Caution")
                     Exit Sub
                 End If
+            Else
+                Exit Sub
             End If
         End If
 
 
-        ' A cancelled dialog keeps any earlier path, and the earlier file is then read.
         If sfiledatapath = "" Then Exit Sub
 
         ' This makes room for indexes 0 to 130. The loop fills 0 to 119, and colour entries are

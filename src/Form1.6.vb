@@ -69,8 +69,7 @@ Partial Public Class Form1
                 If sfiledatapath <> "" Then .FileName = sfiledatapath
                 .AddExtension = True
                 If .ShowDialog() <> DialogResult.OK Then Return
-                ' The comparison is case-sensitive, so only a lower-case ".csv" extension passes.
-                If System.IO.Path.GetExtension(.FileName) = ".csv" Then
+                If LCase(System.IO.Path.GetExtension(.FileName)) = ".csv" Then
                     sfiledatapath = .FileName
                 Else
                     MsgBox("Can be use CSV only", MsgBoxStyle.OkOnly, "Caution")

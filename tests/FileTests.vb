@@ -48,6 +48,15 @@ Public Class FileTests
             Assert.Equal(saved, State(f))
             Assert.Equal(Color.Orange.ToArgb(), f.Label10.BackColor.ToArgb())
             Assert.EndsWith(file.Substring(file.Length - 21), f.Text)
+            ' Load settings, cancelled, leaves the boxes as they are.
+            f.TextBox1.Text = "0.7"
+            Dim cancelled = WhenDialog(f, Function(d)
+                                              d.Close()
+                                              Return d.Text
+                                          End Function)
+            f.Button7.PerformClick()
+            Assert.NotNull(cancelled())
+            Assert.Equal("0.7", f.TextBox1.Text)
             Dim said = Message(f)
             CallPrivate(f, "DataSave", "DATA", file & ".data.csv")
             CallPrivate(f, "DataOpen", "SETTING", file & ".data.csv")

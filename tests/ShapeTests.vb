@@ -81,9 +81,10 @@ Public Class ShapeTests
             f.CheckBox27.Checked = True
             Dim wide = RunTo(f, 1)
             ' The pulse's front is at cell 22 after one step: dispersion passes a share one cell
-            ' ahead, wide dispersion two cells ahead; the plain one keeps the sum.
+            ' ahead, wide dispersion two cells ahead; both keep the sum.
             Assert.Equal(0.0, none("F(1)")(21))
             Assert.Equal(none("F(1)").Sum(), spread("F(1)").Sum(), 9)
+            Assert.Equal(none("F(1)").Sum(), wide("F(1)").Sum(), 9)
             Assert.True(spread("F(1)")(21) > 0)
             Assert.Equal(0.0, spread("F(1)")(20))
             Assert.Equal(0.3 * 0.05 * 0.2, wide("F(1)")(20), 9)
@@ -151,6 +152,12 @@ Public Class ShapeTests
             Dim red = Ys(f, s40 + 36.5 * tl, Color.Red)
             Assert.InRange(red.Min(), top - 2, top + 2)
             Assert.True(red.Count >= 2)
+            ' A run draws the beam with marker 1 set beyond the last cell.
+            f.TextBox19.Text = "500"
+            f.CheckBox20.Checked = True
+            f.CheckBox21.Checked = True
+            Run(f, Function() True)
+            Assert.NotEmpty(Ys(f, s40 + 100.5 * tl, Color.Black))
         End Using
     End Sub
 
