@@ -71,7 +71,6 @@ Partial Public Class Form1
             Button1.Text = "Start"
             Button2.Text = "Pause"
         End If
-        Me.TextBox24.Top = -1000
         ' "Start with these settings" saved this file; the window starts with them.
         If My.Computer.FileSystem.FileExists(StatusFileName) Then
             CheckBox23.Checked = True
