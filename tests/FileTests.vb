@@ -1,4 +1,4 @@
-''' <summary>Issue 3: settings, the comment, start-up settings and wave data files.</summary>
+''' <summary>Settings, the comment, start-up settings and wave data files.</summary>
 Public Class FileTests
     ''' <summary>What a message box said, from the one the program opens.</summary>
     Private Shared Function Message(f As Form) As Func(Of String)

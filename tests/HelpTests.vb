@@ -1,7 +1,7 @@
 Imports System.Globalization
 Imports System.Threading
 
-''' <summary>Issue 5: Help opens the help page of the UI's language through Explorer.exe.</summary>
+''' <summary>Help opens the help page of the UI's language through Explorer.exe.</summary>
 Public Class HelpTests
     <Fact>
     Sub HelpOpensThePageOfTheUILanguage()

@@ -1,9 +1,9 @@
-''' <summary>Issue 4: arrow-key stepping, the export and label check boxes, the colour keys.</summary>
+''' <summary>Arrow-key stepping, the export and label check boxes, the colour keys.</summary>
 Public Class InputTests
     <Fact>
     Sub ArrowKeysStepEachBoxWithinItsRange()
         Using f = Open()
-            ' Box, min, max, small step, large step (shared/KEYS.md).
+            ' Box, min, max, small step, large step.
             Dim rows = {(f.TextBox11, 0.1, 10.0, 0.1, 1.0), (f.TextBox12, 0, 1000, 1, 10), (f.TextBox13, -500, 500, 1, 10),
                         (f.TextBox14, 0, 100000, 1, 10), (f.TextBox15, 0, 1000, 1, 10), (f.TextBox16, 0, 1000, 1, 10),
                         (f.TextBox17, 0, 100000, 1, 10), (f.TextBox18, 0, 1000, 1, 10), (f.TextBox19, 0, 1000, 1, 10),

@@ -1,4 +1,4 @@
-''' <summary>Issue 2: the fifteen presets of shared/PRESETS.md.</summary>
+''' <summary>The fifteen presets.</summary>
 Public Class PresetTests
     <Fact>
     Sub EachPresetSetsItsRowAndRedraws()

@@ -1,4 +1,4 @@
-''' <summary>Issue 2: the window, Start/Stop, pause, auto pause, overflow, export and resizing.</summary>
+''' <summary>The window, Start/Stop, pause, auto pause, overflow, export and resizing.</summary>
 Public Class RunTests
     <Fact>
     Sub OpensOnFrameZeroWithTheStandardPulse()

@@ -1,4 +1,4 @@
-''' <summary>Issue 2: start profiles, damping, ends and display options.</summary>
+''' <summary>Start profiles, damping, ends and display options.</summary>
 Public Class ShapeTests
     <Fact>
     Sub EachWaveShapeRedrawsFrameZeroAndBecomesTheStartProfile()
