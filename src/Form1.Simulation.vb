@@ -39,7 +39,7 @@ Partial Public Class Form1
         Dim ddx As Integer = Val(TextBox17.Text)
         If CheckBox17.Checked = True Then
             ' A charge window reaching past Cells is replaced by the two cells Cells - 2 and Cells
-            ' - 1, so the sum at 867 stays inside the arrays.
+            ' - 1, so the charge sum stays inside the arrays.
             If Cells < QStart + QLen Then
                 QStart = CInt(Cells - 2)
                 QLen = 1
@@ -204,8 +204,8 @@ Partial Public Class Form1
         Times = 0
         Dim Dt As Double
         Dt = Val(TextBox1.Text)
-        ' An upper bound of Cells + 1 gives one spare slot past the last cell. The shift at 388
-        ' reads it.
+        ' An upper bound of Cells + 1 gives one spare slot past the last cell. The velocity shift
+        ' below reads it.
         Dim FM1(), Constr1(), Constr1f(), FMZ(), UMZ(), FZ() As Double
         ReDim FMZ(Cells + 1)
         ReDim FM1(Cells + 1)
@@ -602,7 +602,7 @@ Partial Public Class Form1
         '計算はじまり
         If Button1.BackColor <> Color.Green Then
             ' A green Button1 means stopped. The loop runs only when the button is not green at
-            ' entry, and ends when it turns green (599) or on overflow.
+            ' entry, and ends when it turns green or on overflow.
             Do
                 Application.DoEvents()
                 PictureBox1.Image = bm
@@ -667,8 +667,8 @@ Partial Public Class Form1
                     Else
                         Button1.Text = "Start"
                     End If
-                    ' Restores the left-end setting that CheckBox18 may have switched at 661, so
-                    ' the next run starts with the user's choice.
+                    ' Restores the left-end setting that CheckBox18 may have switched during the
+                    ' run, so the next run starts with the user's choice.
                     CheckBox15.Checked = fLastLeft
                     Exit Do
                 End If
@@ -801,14 +801,14 @@ Partial Public Class Form1
                 'F(i+1/2)=F(i)-rho*E^2*(U(i+1)-U(i))*dt
                 For i = 0 To Cells - 1
                     ' Leapfrog step: velocity is advanced from the old pressure first, and the
-                    ' pressure update at 839 then uses this new velocity. UMZ(i) sits between
+                    ' pressure update below then uses this new velocity. UMZ(i) sits between
                     ' FM1(i) and FM1(i+1). Swapping the two updates breaks this staggering. With
                     ' unit wave speed the scheme stays bounded only for Dt up to 1, and at Dt = 1
                     ' a pulse moves exactly one cell per step.
                     UMZ(i) = UMZ(i) - Dt * (FM1(i + 1) - FM1(i))
                 Next
                 ' An unchecked end box means a fixed end, so velocity is held at zero there. A
-                ' checked box instead zeroes pressure at that end after the pressure update (841).
+                ' checked box instead zeroes pressure at that end after the pressure update.
                 ' Each end therefore always has exactly one of the two fields pinned.
                 If CheckBox4.Checked = False Then UMZ(Cells) = 0 '右固定
                 If CheckBox15.Checked = False Then UMZ(0) = 0     '左固定
@@ -967,7 +967,7 @@ Partial Public Class Form1
 
 
                 ' FZp(Times) is the mean pressure over the QLen + 1 cells starting at QStart. The
-                ' clamp at 40 keeps this window inside the array.
+                ' clamp on QStart and QLen at the top keeps this window inside the array.
                 If CheckBox17.Checked = True Then
                     For i = QStart To QStart + QLen
                         FZp(Times) += FM1(i) / (QLen + 1)
@@ -982,7 +982,7 @@ Partial Public Class Form1
                             GGy = S20 + FZp(i + 1) * Acel3
                             g.DrawLine(GLinePotential, Bb, GFFy, GGx, GGy)
                             ' The guards keep i - 2 and i - 6 at 1 or more. This curve is the
-                            ' one-step change of the charge scaled by QLen / 3. The one at 883 is
+                            ' one-step change of the charge scaled by QLen / 3. The next one is
                             ' the five-step change scaled by QLen / 24.
                             If i > 2 Then   '2Pixel以降
                                 GFFy = S20 + QLen * (FZp(i - 1) - FZp(i - 2)) * Acel3 / 3
@@ -1009,7 +1009,7 @@ Partial Public Class Form1
                             GGy = S20 + FM1(MC + 1) * Acel3
                         End If
                         ' Subtracting Tl puts each pressure point at MC·Tl, the same x as the
-                        ' velocity drawn at 740.
+                        ' velocity drawn above.
                         g.DrawLine(GLinePress, GGx - Tl, Bb, GFFy - Tl, GGy)
                     Next
                 Else
