@@ -45,17 +45,17 @@ Partial Public Class Form1
                 QLen = 1
             End If
         End If
-        Dim NextStop, fn2, RawDatafn As String
+        Dim NextStop, fn2, RawDataText As String
         Dim S1 As Integer = 1
         NextStop = ""
         fn2 = ""
-        RawDatafn = ""
+        RawDataText = ""
 
         Dim bm As New Bitmap(PictureBox1.Width, PictureBox1.Height)
         Dim g As Graphics = Graphics.FromImage(bm)
-        Dim GLineWhite1 As New Pen(Color.LightGray, 1)
-        Dim GLineWhite2 As New Pen(Color.Gray, 1)
-        Dim GLineWhite3 As New Pen(Color.DarkGray, 1)
+        Dim GLineLightGray As New Pen(Color.LightGray, 1)
+        Dim GLineGray As New Pen(Color.Gray, 1)
+        Dim GLineDarkGray As New Pen(Color.DarkGray, 1)
         Dim GLineBlack As New Pen(Color.Black, 1)
         Dim GLineParticleVelocity As New Pen(ColorParticleVelocityLine, 1)
         Dim GBrushParticleVelocity As New SolidBrush(ColorParticleVelocityLine)
@@ -172,23 +172,23 @@ Partial Public Class Form1
         End If
         '軸
         GGx = 0 : Bb = GGx + S40 + Cells * Tl     '16pixel
-        GFFy = S20 : GGy = GFFy : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
-        GFFy = S30 : GGy = GFFy : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
+        GFFy = S20 : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+        GFFy = S30 : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
 
         If CheckBox15.Checked = False Then  '左固定
             GGx = S40 : Bb = GGx
-            GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
-            GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
+            GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+            GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
         End If
         If CheckBox4.Checked = False Then  '右固定
             GGx = S40 + Tl * (Cells - 1) : Bb = GGx
-            GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
-            GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
+            GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+            GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
         End If
         If Ratio <> 1 Then
             GGx = S40 + Tl * Border : Bb = GGx
-            GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineWhite3, GGx, GFFy, Bb, GGy)
-            GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineWhite3, GGx, GFFy, Bb, GGy)
+            GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
+            GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
 
         End If
         If CheckBox17.Checked = True Then
@@ -213,8 +213,8 @@ Partial Public Class Form1
         ReDim UMZ(Cells + 1), Constr1(Cells + 1), Constr1f(Cells + 1), FZ(Cells + 1)
         Dim FZp(iMaxDataNo) As Double
 
-        Dim DampCalc As Double
-        DampCalc = Val(TextBox30.Text)
+        Dim DisplacementScale As Double
+        DisplacementScale = Val(TextBox30.Text)
         Array.Clear(UMZ, 0, Cells + 1)
         Array.Clear(FM1, 0, Cells + 1)
         Array.Clear(FZ, 0, Cells + 1)
@@ -521,8 +521,8 @@ Partial Public Class Form1
                     GGy = S30 + UMZ(MC + 1) * Acel3 * Ratio
                     g.DrawLine(GLineParticleVelocity, GGx, Bb, GFFy, GGy)
                     If CheckBox16.Checked = True Then
-                        Bb = S30 + FZ(MC) * Acel3 * DampCalc
-                        GGy = S30 + FZ(MC + 1) * Acel3 * DampCalc
+                        Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
+                        GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
                         g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                     End If
                 Else
@@ -530,8 +530,8 @@ Partial Public Class Form1
                     GGy = S30 + UMZ(MC + 1) * Acel3
                     g.DrawLine(GLineParticleVelocity, GGx, Bb, GFFy, GGy)
                     If CheckBox16.Checked = True Then
-                        Bb = S30 + FZ(MC) * Acel3 * DampCalc
-                        GGy = S30 + FZ(MC + 1) * Acel3 * DampCalc
+                        Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
+                        GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
                         g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                     End If
                 End If
@@ -546,8 +546,8 @@ Partial Public Class Form1
                 GGy = S20 + FM1(MC + 1) * Acel3
                 g.DrawLine(GLinePress, GGx, Bb, GFFy, GGy)
                 If CheckBox16.Checked = True Then
-                    Bb = S30 + FZ(MC) * Acel3 * DampCalc
-                    GGy = S30 + FZ(MC + 1) * Acel3 * DampCalc
+                    Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
+                    GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
                     g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                 End If
             Next
@@ -557,9 +557,9 @@ Partial Public Class Form1
             GGx = S40 + Tl * 0 : Bb = GGx
             Ll = S60 * 1.2 : Dd = -Ll : Ll = Ll + S50 : Dd = Dd + S50
             GFFy = S50 + S60 : GGy = S50 - S60
-            g.DrawLine(GLineWhite1, GGx, Ll, Bb, Dd)
+            g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
             GGx = S40 + Tl * (Cells - 1) : Bb = GGx
-            g.DrawLine(GLineWhite1, GGx, Ll, Bb, Dd)
+            g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
 
             If CheckBox21.Checked = True Then
                 Dim Band1 As Single
@@ -567,9 +567,9 @@ Partial Public Class Form1
                 'グラフポイントの表示（縦線）
                 If Val(TextBox19.Text) < Cells Then     '縦線
                     GGx = S40 + Tl * Band1 : Bb = GGx
-                    g.DrawLine(GLineWhite1, GGx, Ll, Bb, Dd)
+                    g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
                     GGx = (S40 + Tl * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
-                    g.DrawLine(GLineWhite2, GGx, GFFy, Bb, GGy)
+                    g.DrawLine(GLineGray, GGx, GFFy, Bb, GGy)
                     If CheckBox22.Checked = True Then     '座標表示
                         ' Right-aligns the label at about 12 px per character, ending 2 px left of
                         ' the marker.
@@ -579,9 +579,9 @@ Partial Public Class Form1
                 Band1 = Val(TextBox21.Text)
                 If Band1 > 0 And Band1 < Cells Then     '縦線
                     GGx = S40 + Tl * Band1 : Bb = GGx
-                    g.DrawLine(GLineWhite1, GGx, Ll, Bb, Dd)
+                    g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
                     GGx = (S40 + Tl * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
-                    g.DrawLine(GLineWhite2, GGx, GFFy, Bb, GGy)
+                    g.DrawLine(GLineGray, GGx, GFFy, Bb, GGy)
                     If CheckBox22.Checked = True Then     '座標表示
                         g.DrawString(TextBox23.Text, DrawFont, GBrushCharacter, GGx - TextBox23.Text.Length * 12 - 2, Ll - 10)
                     End If
@@ -638,24 +638,24 @@ Partial Public Class Form1
                         ' The header overwrites RawFileName, so each run starts a new file and
                         ' later rows are appended. Every row ends with a trailing comma.
                         If Times = 0 Then
-                            RawDatafn = "Raw Data from FDTD1" & vbCrLf & "U(dt*n) F(dt*n)" & vbCrLf & "X=,"
+                            RawDataText = "Raw Data from FDTD1" & vbCrLf & "U(dt*n) F(dt*n)" & vbCrLf & "X=,"
                             For MC = 0 To Cells
-                                RawDatafn = RawDatafn & MC.ToString & ","
+                                RawDataText = RawDataText & MC.ToString & ","
                             Next
-                            RawDatafn = RawDatafn & vbCrLf
-                            My.Computer.FileSystem.WriteAllText(RawFileName, RawDatafn, False)
+                            RawDataText = RawDataText & vbCrLf
+                            My.Computer.FileSystem.WriteAllText(RawFileName, RawDataText, False)
                         End If
-                        RawDatafn = "U(" & Times.ToString & "),"
+                        RawDataText = "U(" & Times.ToString & "),"
                         For MC = 0 To Cells
-                            RawDatafn = RawDatafn & UMZ(MC) & ","
+                            RawDataText = RawDataText & UMZ(MC) & ","
                         Next
-                        RawDatafn = RawDatafn & vbCrLf
-                        RawDatafn = RawDatafn & "F(" & Times.ToString & "),"
+                        RawDataText = RawDataText & vbCrLf
+                        RawDataText = RawDataText & "F(" & Times.ToString & "),"
                         For MC = 0 To Cells
-                            RawDatafn = RawDatafn & FM1(MC) & ","
+                            RawDataText = RawDataText & FM1(MC) & ","
                         Next
-                        RawDatafn = RawDatafn & vbCrLf
-                        My.Computer.FileSystem.WriteAllText(RawFileName, RawDatafn, True)     'Appends text to the end of a file
+                        RawDataText = RawDataText & vbCrLf
+                        My.Computer.FileSystem.WriteAllText(RawFileName, RawDataText, True)     'Appends text to the end of a file
                     End If
                 End If
 
@@ -764,31 +764,31 @@ Partial Public Class Form1
                 End If
                 '軸
                 GGx = 0 : Bb = GGx + S40 + Cells * Tl     '16pixel
-                GFFy = S20 : GGy = GFFy : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
-                GFFy = S30 : GGy = GFFy : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
+                GFFy = S20 : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+                GFFy = S30 : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
 
                 If CheckBox28.Checked = True Then '全長軸
                     GGx = S40 : Bb = Tl * Cells + GGx
-                    GFFy = S50 : GGy = GFFy : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
-                    GFFy = S50 - S60 : GGy = S50 + S60 : g.DrawLine(GLineWhite1, GGx, GFFy, GGx, GGy)
+                    GFFy = S50 : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+                    GFFy = S50 - S60 : GGy = S50 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, GGx, GGy)
 
                     g.DrawString("time", DrawFont, GBrushSea, S40 + Tl * Cells, S50, DrawFormat)
                 End If
 
                 If CheckBox15.Checked = False Then  '左固定
                     GGx = S40 : Bb = GGx
-                    GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
-                    GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
+                    GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+                    GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
                 End If
                 If CheckBox4.Checked = False Then  '右固定
                     GGx = S40 + Tl * (Cells) : Bb = GGx
-                    GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
-                    GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineWhite1, GGx, GFFy, Bb, GGy)
+                    GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+                    GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
                 End If
                 If Ratio <> 1 Then
                     GGx = S40 + Tl * Border : Bb = GGx
-                    GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineWhite3, GGx, GFFy, Bb, GGy)
-                    GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineWhite3, GGx, GFFy, Bb, GGy)
+                    GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
+                    GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
                 End If
                 If CheckBox17.Checked = True Then
                     GGx = S40 + Tl * QStart : Bb = GGx
@@ -830,8 +830,8 @@ Partial Public Class Form1
                             GGy = S30 + UMZ(MC + 1) * Acel3 * Ratio
                             g.DrawLine(GLineParticleVelocity, GGx, Bb, GFFy, GGy)
                             If CheckBox16.Checked = True Then
-                                Bb = S30 + FZ(MC) * Acel3 * DampCalc
-                                GGy = S30 + FZ(MC + 1) * Acel3 * DampCalc
+                                Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
+                                GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
                                 g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                             End If
                         Else
@@ -839,8 +839,8 @@ Partial Public Class Form1
                             GGy = S30 + UMZ(MC + 1) * Acel3
                             g.DrawLine(GLineParticleVelocity, GGx, Bb, GFFy, GGy)
                             If CheckBox16.Checked = True Then
-                                Bb = S30 + FZ(MC) * Acel3 * DampCalc
-                                GGy = S30 + FZ(MC + 1) * Acel3 * DampCalc
+                                Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
+                                GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
                                 g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                             End If
                         End If
@@ -852,8 +852,8 @@ Partial Public Class Form1
                         GGy = S30 + UMZ(MC + 1) * Acel3
                         g.DrawLine(GLineParticleVelocity, GGx, Bb, GFFy, GGy)
                         If CheckBox16.Checked = True Then
-                            Bb = S30 + FZ(MC) * Acel3 * DampCalc
-                            GGy = S30 + FZ(MC + 1) * Acel3 * DampCalc
+                            Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
+                            GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
                             g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                         End If
                     Next
@@ -865,9 +865,9 @@ Partial Public Class Form1
                     Band2 = 0.2
                     GGx = S40 + Tl * 0 : Bb = GGx
                     Ll = S60 * 1.2 : Dd = -Ll : Ll = Ll + S50 : Dd = Dd + S50
-                    g.DrawLine(GLineWhite1, GGx, Ll, Bb, Dd)
+                    g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
                     GGx = S40 + Tl * (Cells - 1) : Bb = GGx
-                    g.DrawLine(GLineWhite1, GGx, Ll, Bb, Dd)
+                    g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
                     If CheckBox21.Checked = True Then
                         Band1 = Val(TextBox19.Text)
                         'グラフポイントの表示（縦線）
@@ -880,9 +880,9 @@ Partial Public Class Form1
                             GFFy = GFFy + S50
                             GGy = GGy + S50
                             GGx = S40 + Tl * (Band1) : Bb = GGx
-                            g.DrawLine(GLineWhite1, GGx, Ll, Bb, Dd)
+                            g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
                             GGx = (S40 + Tl * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
-                            g.DrawLine(GLineWhite2, GGx, GFFy, Bb, GGy)
+                            g.DrawLine(GLineGray, GGx, GFFy, Bb, GGy)
                             If CheckBox22.Checked = True Then     '座標表示
                                 g.DrawString(TextBox22.Text, DrawFont, GBrushCharacter, GGx - TextBox22.Text.Length * 12 - 2, Ll - 10)
                             End If
@@ -894,9 +894,9 @@ Partial Public Class Form1
                             GFFy = GFFy + S50
                             GGy = GGy + S50
                             GGx = S40 + Tl * (Band1) : Bb = GGx
-                            g.DrawLine(GLineWhite1, GGx, Ll, Bb, Dd)
+                            g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
                             GGx = (S40 + Tl * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
-                            g.DrawLine(GLineWhite2, GGx, GFFy, Bb, GGy)
+                            g.DrawLine(GLineGray, GGx, GFFy, Bb, GGy)
                             If CheckBox22.Checked = True Then     '座標表示
                                 g.DrawString(TextBox23.Text, DrawFont, GBrushCharacter, GGx - TextBox23.Text.Length * 12 - 2, Ll - 10)
                             End If
