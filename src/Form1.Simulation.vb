@@ -14,9 +14,9 @@ Partial Public Class Form1
         Dim Period, Cells, Border As Integer
         Dim Ratio As Single
         Dim WaveWidth, W, Wn As Integer
-        Dim H, Source, Para As Double
+        Dim H, Source, GaussWidth As Double
         Dim SinVal As Double
-        Dim S As Integer
+        Dim PauseStep As Integer
         Dim QStart, QLen As Double
 
         Period = Val(TextBox2.Text)
@@ -31,8 +31,8 @@ Partial Public Class Form1
         If RadioButton3.Checked = False Then H = 1
         Source = Val(TextBox9.Text)
         If RadioButton4.Checked = False Then Source = 0
-        Para = Val(TextBox10.Text)
-        S = 0
+        GaussWidth = Val(TextBox10.Text)
+        PauseStep = 0
 
         QStart = Val(TextBox15.Text)
         QLen = Val(TextBox16.Text)
@@ -45,10 +45,10 @@ Partial Public Class Form1
                 QLen = 1
             End If
         End If
-        Dim NextStop, fn2, RawDataText As String
-        Dim S1 As Integer = 1
+        Dim NextStop, FrameFile, RawDataText As String
+        Dim PauseOffset As Integer = 1
         NextStop = ""
-        fn2 = ""
+        FrameFile = ""
         RawDataText = ""
 
         Dim bm As New Bitmap(PictureBox1.Width, PictureBox1.Height)
@@ -67,18 +67,18 @@ Partial Public Class Form1
         Dim GLinePotential As New Pen(ColorPotentialLine, 1)
         Dim GBrushPotential As New SolidBrush(ColorPotentialLine)
 
-        Dim cction As System.Drawing.Color
+        Dim PotentialShade As System.Drawing.Color
         ' Semi-transparent variants of the charge colour (alpha 190 and 130) used for the
         ' derivative and echo curves. Halved channels are converted to integers.
-        cction = System.Drawing.Color.FromArgb(190, ColorPotentialLine.R / 2, ColorPotentialLine.G, ColorPotentialLine.B)
-        Dim GLinePotential2 As New Pen(cction, 1)
-        Dim GBrushPotential2 As New SolidBrush(cction)
-        cction = System.Drawing.Color.FromArgb(130, ColorPotentialLine.R, ColorPotentialLine.G, ColorPotentialLine.B / 2)
-        Dim GLinePotential1 As New Pen(cction, 1)
-        Dim GBrushPotential1 As New SolidBrush(cction)
+        PotentialShade = System.Drawing.Color.FromArgb(190, ColorPotentialLine.R / 2, ColorPotentialLine.G, ColorPotentialLine.B)
+        Dim GLinePotential2 As New Pen(PotentialShade, 1)
+        Dim GBrushPotential2 As New SolidBrush(PotentialShade)
+        PotentialShade = System.Drawing.Color.FromArgb(130, ColorPotentialLine.R, ColorPotentialLine.G, ColorPotentialLine.B / 2)
+        Dim GLinePotential1 As New Pen(PotentialShade, 1)
+        Dim GBrushPotential1 As New SolidBrush(PotentialShade)
 
-        Dim GLineSea As New Pen(Color.Blue, 1)
-        Dim GBrushSea As New SolidBrush(Color.Blue)
+        Dim GLineTotalPressure As New Pen(Color.Blue, 1)
+        Dim GBrushTotalPressure As New SolidBrush(Color.Blue)
         Dim GBrushCharacter As New SolidBrush(Color.Black)
         Dim DrawFont As New Font("Arial", 12)
         Dim DrawFont2 As New Font("Arial", 20)
@@ -94,7 +94,7 @@ Partial Public Class Form1
             GLinePotential.Width = 2
             GLinePotential2.Width = 2
             GLinePotential1.Width = 2
-            GLineSea.Width = 2
+            GLineTotalPressure.Width = 2
         End If
         If CheckBox11.Checked = True Then
             GLineParticleVelocity.Color = Color.Black
@@ -109,13 +109,13 @@ Partial Public Class Form1
             GBrushPotential.Color = Color.Black
             GBrushPotential2.Color = Color.Black
             GBrushPotential1.Color = Color.Black
-            GBrushSea.Color = Color.Black
+            GBrushTotalPressure.Color = Color.Black
             g.Clear(Color.White)
         Else
             g.Clear(ColorPicBack)
         End If
-        Dim S20, S30, S40, S50, S60 As Single
-        Dim Tl, GFFy, Bb, Dd, Ll As Single
+        Dim PressAxisY, VelAxisY, LeftMargin, ThirdAxisY, YScale As Single
+        Dim CellWidth, GFFy, Bb, Dd, Ll As Single
         Dim dp As Double
         Dim GGx, GGy As Single
         Dim Acel, Acel2 As Single
@@ -123,78 +123,78 @@ Partial Public Class Form1
         Acel2 = Val(TextBox18.Text)
         If CheckBox9.Checked = True Then
             If CheckBox20.Checked = True Or CheckBox28.Checked = True Then
-                ' Up to three bands: pressure baseline S20, velocity baseline S30 and a third band
-                ' at S50. For example, height 470 gives S20 = 450·3/9 - 5 = 145 and S50 = 450·7/9
-                ' + 5 = 355.
-                S20 = (PictureBox1.Height - 20) * 3 / 9 - 5
+                ' Up to three bands: pressure baseline PressAxisY, velocity baseline VelAxisY and a
+                ' third band at ThirdAxisY. For example, height 470 gives PressAxisY = 450·3/9 - 5 =
+                ' 145 and ThirdAxisY = 450·7/9 + 5 = 355.
+                PressAxisY = (PictureBox1.Height - 20) * 3 / 9 - 5
                 If CheckBox12.Checked = True Then
                     ' Under CheckBox9, velocity shares the pressure baseline, shifted by TextBox13
                     ' when CheckBox12 is on.
-                    S30 = S20 + Val(TextBox13.Text)
+                    VelAxisY = PressAxisY + Val(TextBox13.Text)
                 Else
-                    S30 = S20
+                    VelAxisY = PressAxisY
                 End If
-                S50 = (PictureBox1.Height - 20) * 7 / 9 + 5
-                S40 = PictureBox1.Width / 20
+                ThirdAxisY = (PictureBox1.Height - 20) * 7 / 9 + 5
+                LeftMargin = PictureBox1.Width / 20
                 ' Pixels per cell, keeping 100 px at the right where the "time" label is drawn.
-                ' For example, width 800 gives S40 = 40, and with Cells = 330, Tl = (800 - 40 -
-                ' 100) / 330 = 2. Cells must be nonzero.
-                Tl = (PictureBox1.Width - S40 - 100) / Cells
-                ' S60 is negative because screen Y grows downward, so multiplying by it plots
+                ' For example, width 800 gives LeftMargin = 40, and with Cells = 330, CellWidth =
+                ' (800 - 40 - 100) / 330 = 2. Cells must be nonzero.
+                CellWidth = (PictureBox1.Width - LeftMargin - 100) / Cells
+                ' YScale is negative because screen Y grows downward, so multiplying by it plots
                 ' positive values upward. It also sets the half-length of the end markers.
-                S60 = -2 * PictureBox1.Height / 9
+                YScale = -2 * PictureBox1.Height / 9
             Else
-                S20 = (PictureBox1.Height - 20) * 3 / 5 - 5
+                PressAxisY = (PictureBox1.Height - 20) * 3 / 5 - 5
                 If CheckBox12.Checked = True Then
-                    S30 = S20 + Val(TextBox13.Text)
+                    VelAxisY = PressAxisY + Val(TextBox13.Text)
                 Else
-                    S30 = S20
+                    VelAxisY = PressAxisY
                 End If
-                S40 = PictureBox1.Width / 40
-                Tl = (PictureBox1.Width - S40 - 20) / Cells
-                S60 = -2 * PictureBox1.Height / 6
+                LeftMargin = PictureBox1.Width / 40
+                CellWidth = (PictureBox1.Width - LeftMargin - 20) / Cells
+                YScale = -2 * PictureBox1.Height / 6
             End If
         Else
             If CheckBox20.Checked = True Or CheckBox28.Checked = True Then
-                S20 = (PictureBox1.Height - 20) * 4 / 14 - 5
-                S30 = (PictureBox1.Height - 20) * 8 / 14 + 5
-                S50 = (PictureBox1.Height - 20) * 12 / 14 + 5
-                S40 = PictureBox1.Width / 20
-                Tl = (PictureBox1.Width - S40 - 100) / Cells
-                S60 = -1 * PictureBox1.Height / 8
+                PressAxisY = (PictureBox1.Height - 20) * 4 / 14 - 5
+                VelAxisY = (PictureBox1.Height - 20) * 8 / 14 + 5
+                ThirdAxisY = (PictureBox1.Height - 20) * 12 / 14 + 5
+                LeftMargin = PictureBox1.Width / 20
+                CellWidth = (PictureBox1.Width - LeftMargin - 100) / Cells
+                YScale = -1 * PictureBox1.Height / 8
             Else
-                S20 = (PictureBox1.Height - 20) * 3 / 9 - 5
-                S30 = (PictureBox1.Height - 20) * 7 / 9 + 5
-                S40 = PictureBox1.Width / 40
-                Tl = (PictureBox1.Width - S40 - 20) / Cells
-                S60 = -1 * PictureBox1.Height / 5
+                PressAxisY = (PictureBox1.Height - 20) * 3 / 9 - 5
+                VelAxisY = (PictureBox1.Height - 20) * 7 / 9 + 5
+                LeftMargin = PictureBox1.Width / 40
+                CellWidth = (PictureBox1.Width - LeftMargin - 20) / Cells
+                YScale = -1 * PictureBox1.Height / 5
             End If
         End If
         '軸
-        GGx = 0 : Bb = GGx + S40 + Cells * Tl     '16pixel
-        GFFy = S20 : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
-        GFFy = S30 : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+        GGx = 0 : Bb = GGx + LeftMargin + Cells * CellWidth     '16pixel
+        GFFy = PressAxisY : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+        GFFy = VelAxisY : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
 
         If CheckBox15.Checked = False Then  '左固定
-            GGx = S40 : Bb = GGx
-            GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
-            GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+            GGx = LeftMargin : Bb = GGx
+            GFFy = PressAxisY - YScale : GGy = PressAxisY + YScale : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+            GFFy = VelAxisY - YScale : GGy = VelAxisY + YScale : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
         End If
         If CheckBox4.Checked = False Then  '右固定
-            GGx = S40 + Tl * (Cells - 1) : Bb = GGx
-            GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
-            GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+            GGx = LeftMargin + CellWidth * (Cells - 1) : Bb = GGx
+            GFFy = PressAxisY - YScale : GGy = PressAxisY + YScale : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+            GFFy = VelAxisY - YScale : GGy = VelAxisY + YScale : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
         End If
         If Ratio <> 1 Then
-            GGx = S40 + Tl * Border : Bb = GGx
-            GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
-            GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
+            GGx = LeftMargin + CellWidth * Border : Bb = GGx
+            GFFy = PressAxisY - YScale : GGy = PressAxisY + YScale : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
+            GFFy = VelAxisY - YScale : GGy = VelAxisY + YScale : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
 
         End If
         If CheckBox17.Checked = True Then
-            GGx = S40 + Tl * QStart : Bb = GGx
-            GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLinePotential, GGx, GFFy, Bb, GGy)
-            GGx = GGx + Tl * QLen : Bb = GGx : g.DrawLine(GLinePotential, GGx, GFFy, Bb, GGy)
+            GGx = LeftMargin + CellWidth * QStart : Bb = GGx
+            GFFy = PressAxisY - YScale : GGy = PressAxisY + YScale : g.DrawLine(GLinePotential, GGx, GFFy, Bb, GGy)
+            GGx = GGx + CellWidth * QLen : Bb = GGx : g.DrawLine(GLinePotential, GGx, GFFy, Bb, GGy)
         End If
 
         '力学部初期値
@@ -206,11 +206,11 @@ Partial Public Class Form1
         Dt = Val(TextBox1.Text)
         ' An upper bound of Cells + 1 gives one spare slot past the last cell. The velocity shift
         ' below reads it.
-        Dim FM1(), Constr1(), Constr1f(), FMZ(), UMZ(), FZ() As Double
+        Dim FM1(), UMZCopy(), FM1Copy(), FMZ(), UMZ(), FZ() As Double
         ReDim FMZ(Cells + 1)
         ReDim FM1(Cells + 1)
         Dim FDSum(CInt(Val(TextBox28.Text) * Cells + 1)) As Double
-        ReDim UMZ(Cells + 1), Constr1(Cells + 1), Constr1f(Cells + 1), FZ(Cells + 1)
+        ReDim UMZ(Cells + 1), UMZCopy(Cells + 1), FM1Copy(Cells + 1), FZ(Cells + 1)
         Dim FZp(iMaxDataNo) As Double
 
         Dim DisplacementScale As Double
@@ -319,8 +319,8 @@ Partial Public Class Form1
                 For i = 0 To Cells
                     If i >= W And i <= WaveWidth + W Then
                         ' Sine under a Gaussian envelope centred at W + WaveWidth/2 with width
-                        ' Para. Para must be nonzero.
-                        FM1(i) = 1 * Sin((i - W) * 2 * PI / Period) * Exp((-(i - W - WaveWidth / 2) ^ 2) / (Para ^ 2))
+                        ' GaussWidth. GaussWidth must be nonzero.
+                        FM1(i) = 1 * Sin((i - W) * 2 * PI / Period) * Exp((-(i - W - WaveWidth / 2) ^ 2) / (GaussWidth ^ 2))
                     Else
                         FM1(i) = 0
                     End If
@@ -410,7 +410,7 @@ Partial Public Class Form1
                 'ガウスビーム
                 For i = 0 To Cells
                     If i >= W And i <= WaveWidth + W Then
-                        UMZ(i) = 1 * Sin((i - W) * 2 * PI / Period) * Exp((-(i - W - WaveWidth / 2) ^ 2) / (Para ^ 2))
+                        UMZ(i) = 1 * Sin((i - W) * 2 * PI / Period) * Exp((-(i - W - WaveWidth / 2) ^ 2) / (GaussWidth ^ 2))
                     Else
                         UMZ(i) = 0
                     End If
@@ -501,64 +501,64 @@ Partial Public Class Form1
             Next
         End If
 
-        Acel3 = CSng(Val(TextBox29.Text)) * S60
+        Acel3 = CSng(Val(TextBox29.Text)) * YScale
 
         If Ratio <> 1 Then
             For MC = 1 To Cells - 2
-                GGx = S40 + (MC + 1) * Tl : GFFy = GGx + Tl
+                GGx = LeftMargin + (MC + 1) * CellWidth : GFFy = GGx + CellWidth
                 ' Ratio only changes the drawing: beyond Border, pressure is divided by Ratio and
                 ' velocity multiplied by it. The update steps never read Ratio.
                 If MC > Border Then              'Pressure
-                    Bb = S20 + FM1(MC) * Acel3 / Ratio
-                    GGy = S20 + FM1(MC + 1) * Acel3 / Ratio
+                    Bb = PressAxisY + FM1(MC) * Acel3 / Ratio
+                    GGy = PressAxisY + FM1(MC + 1) * Acel3 / Ratio
                 Else
-                    Bb = S20 + FM1(MC) * Acel3
-                    GGy = S20 + FM1(MC + 1) * Acel3
+                    Bb = PressAxisY + FM1(MC) * Acel3
+                    GGy = PressAxisY + FM1(MC + 1) * Acel3
                 End If
                 g.DrawLine(GLinePress, GGx, Bb, GFFy, GGy)
                 If MC > Border Then              'Velocity
-                    Bb = S30 + UMZ(MC) * Acel3 * Ratio
-                    GGy = S30 + UMZ(MC + 1) * Acel3 * Ratio
+                    Bb = VelAxisY + UMZ(MC) * Acel3 * Ratio
+                    GGy = VelAxisY + UMZ(MC + 1) * Acel3 * Ratio
                     g.DrawLine(GLineParticleVelocity, GGx, Bb, GFFy, GGy)
                     If CheckBox16.Checked = True Then
-                        Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
-                        GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
+                        Bb = VelAxisY + FZ(MC) * Acel3 * DisplacementScale
+                        GGy = VelAxisY + FZ(MC + 1) * Acel3 * DisplacementScale
                         g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                     End If
                 Else
-                    Bb = S30 + UMZ(MC) * Acel3
-                    GGy = S30 + UMZ(MC + 1) * Acel3
+                    Bb = VelAxisY + UMZ(MC) * Acel3
+                    GGy = VelAxisY + UMZ(MC + 1) * Acel3
                     g.DrawLine(GLineParticleVelocity, GGx, Bb, GFFy, GGy)
                     If CheckBox16.Checked = True Then
-                        Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
-                        GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
+                        Bb = VelAxisY + FZ(MC) * Acel3 * DisplacementScale
+                        GGy = VelAxisY + FZ(MC + 1) * Acel3 * DisplacementScale
                         g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                     End If
                 End If
             Next
         Else
             For MC = 0 To Cells - 2
-                GGx = S40 + (MC + 1) * Tl : GFFy = GGx + Tl
-                Bb = S30 + UMZ(MC) * Acel3
-                GGy = S30 + UMZ(MC + 1) * Acel3
-                g.DrawLine(GLineParticleVelocity, GGx + Tl, Bb, GFFy + Tl, GGy)
-                Bb = S20 + FM1(MC) * Acel3
-                GGy = S20 + FM1(MC + 1) * Acel3
+                GGx = LeftMargin + (MC + 1) * CellWidth : GFFy = GGx + CellWidth
+                Bb = VelAxisY + UMZ(MC) * Acel3
+                GGy = VelAxisY + UMZ(MC + 1) * Acel3
+                g.DrawLine(GLineParticleVelocity, GGx + CellWidth, Bb, GFFy + CellWidth, GGy)
+                Bb = PressAxisY + FM1(MC) * Acel3
+                GGy = PressAxisY + FM1(MC + 1) * Acel3
                 g.DrawLine(GLinePress, GGx, Bb, GFFy, GGy)
                 If CheckBox16.Checked = True Then
-                    Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
-                    GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
+                    Bb = VelAxisY + FZ(MC) * Acel3 * DisplacementScale
+                    GGy = VelAxisY + FZ(MC + 1) * Acel3 * DisplacementScale
                     g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                 End If
             Next
         End If
 
         If CheckBox20.Checked = True Then '片端波形
-            GGx = S40 + Tl * 0 : Bb = GGx
-            Ll = S60 * 1.2 : Dd = -Ll : Ll = Ll + S50 : Dd = Dd + S50
-            GFFy = S50 + S60 : GGy = S50 - S60
+            GGx = LeftMargin + CellWidth * 0 : Bb = GGx
+            Ll = YScale * 1.2 : Dd = -Ll : Ll = Ll + ThirdAxisY : Dd = Dd + ThirdAxisY
+            GFFy = ThirdAxisY + YScale : GGy = ThirdAxisY - YScale
             g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
-            GGx = S40 + Tl * (Cells - 1) : Bb = GGx
+            GGx = LeftMargin + CellWidth * (Cells - 1) : Bb = GGx
             g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
 
             If CheckBox21.Checked = True Then
@@ -566,9 +566,9 @@ Partial Public Class Form1
                 Band1 = Val(TextBox19.Text)
                 'グラフポイントの表示（縦線）
                 If Val(TextBox19.Text) < Cells Then     '縦線
-                    GGx = S40 + Tl * Band1 : Bb = GGx
+                    GGx = LeftMargin + CellWidth * Band1 : Bb = GGx
                     g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
-                    GGx = (S40 + Tl * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
+                    GGx = (LeftMargin + CellWidth * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
                     g.DrawLine(GLineGray, GGx, GFFy, Bb, GGy)
                     If CheckBox22.Checked = True Then     '座標表示
                         ' Right-aligns the label at about 12 px per character, ending 2 px left of
@@ -578,9 +578,9 @@ Partial Public Class Form1
                 End If
                 Band1 = Val(TextBox21.Text)
                 If Band1 > 0 And Band1 < Cells Then     '縦線
-                    GGx = S40 + Tl * Band1 : Bb = GGx
+                    GGx = LeftMargin + CellWidth * Band1 : Bb = GGx
                     g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
-                    GGx = (S40 + Tl * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
+                    GGx = (LeftMargin + CellWidth * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
                     g.DrawLine(GLineGray, GGx, GFFy, Bb, GGy)
                     If CheckBox22.Checked = True Then     '座標表示
                         g.DrawString(TextBox23.Text, DrawFont, GBrushCharacter, GGx - TextBox23.Text.Length * 12 - 2, Ll - 10)
@@ -618,18 +618,18 @@ Partial Public Class Form1
                         Dim r As New Rectangle(x, y, width, height)
                         Dim img As Image = CapterImage(r)
                         'ファイル名に通し番号を4桁で付加する
-                        fn2 = AnimeFileName & "dt" & Format(Times, "0000") & ".Jpg"
+                        FrameFile = AnimeFileName & "dt" & Format(Times, "0000") & ".Jpg"
                         ' Frames are named with a four-digit step count, e.g. step 7 gives
                         ' "dt0007.Jpg" after AnimeFileName.
-                        img.Save(fn2, ImageFormat.Jpeg)
+                        img.Save(FrameFile, ImageFormat.Jpeg)
                         img.Dispose()
                     Catch ex As Exception
 
                     End Try
                 End If
                 ' Recomputed each step so a change to TextBox29 rescales the plot while running.
-                ' Acel3 carries S60's negative sign.
-                Acel3 = CSng(Val(TextBox29.Text)) * S60
+                ' Acel3 carries YScale's negative sign.
+                Acel3 = CSng(Val(TextBox29.Text)) * YScale
 
                 ' Raw data covers only steps 0 to 99. It is written before this step's update, so
                 ' row U(0)/F(0) is the starting profile.
@@ -679,11 +679,11 @@ Partial Public Class Form1
                     ' the first colon is checked. At step 50 that entry is dropped, leaving "120",
                     ' and Button2 turns yellow to hold the wait loop below.
                     If InStr(TextBox14.Text, ":") <> 0 Then
-                        S = Val(Mid(TextBox14.Text, 1, InStr(TextBox14.Text, ":") - 1))
+                        PauseStep = Val(Mid(TextBox14.Text, 1, InStr(TextBox14.Text, ":") - 1))
                     Else
-                        S = Val(TextBox14.Text)
+                        PauseStep = Val(TextBox14.Text)
                     End If
-                    If S = Times Then
+                    If PauseStep = Times Then
                         If CltInfoTxt = "ja" Then
                             Button2.Text = "再開"
                         Else
@@ -698,11 +698,11 @@ Partial Public Class Form1
                             ' TextBox25, e.g. 50 + 25 = 75. Cancel returns "", which keeps the old
                             ' number. Times has already passed that number, so no further pause
                             ' occurs.
-                            S1 = Val(TextBox25.Text)
+                            PauseOffset = Val(TextBox25.Text)
                             If CltInfoTxt = "ja" Then
-                                NextStop = InputBox("次の停止回数を入力ください。" & vbCrLf & "キャンセルで次の停止せず続行します。", "次停止", Str(Times + S1), Me.Left + Button2.Left - 100, Me.Top + Button2.Top)
+                                NextStop = InputBox("次の停止回数を入力ください。" & vbCrLf & "キャンセルで次の停止せず続行します。", "次停止", Str(Times + PauseOffset), Me.Left + Button2.Left - 100, Me.Top + Button2.Top)
                             Else
-                                NextStop = InputBox("Please input next pause point:", "Next Pause", Str(Times + S1), Me.Left + Button2.Left - 100, Me.Top + Button2.Top)
+                                NextStop = InputBox("Please input next pause point:", "Next Pause", Str(Times + PauseOffset), Me.Left + Button2.Left - 100, Me.Top + Button2.Top)
                             End If
                             If NextStop <> "" Then
                                 TextBox14.Text = NextStop
@@ -752,7 +752,7 @@ Partial Public Class Form1
                     If CheckBox17.Checked = True Then g.DrawString("Q(V)電荷", DrawFont, GBrushPotential, 430, 0, DrawFormat)
                     If CheckBox17.Checked = True Then g.DrawString("dQ/dt", DrawFont, GBrushPotential2, 510, 0, DrawFormat)
                     If CheckBox17.Checked = True Then g.DrawString("≈ｴｺｰ", DrawFont, GBrushPotential1, 560, 0, DrawFormat)
-                    If CheckBox28.Checked = True Then g.DrawString("総圧∝総歪∝電荷", DrawFont, GBrushSea, 430, 0, DrawFormat)
+                    If CheckBox28.Checked = True Then g.DrawString("総圧∝総歪∝電荷", DrawFont, GBrushTotalPressure, 430, 0, DrawFormat)
                 Else
                     g.DrawString("P(F)Press.", DrawFont, GBrushPress, 140, 0, DrawFormat)
                     g.DrawString("dU/dtPrtclVlcty.", DrawFont, GBrushParticleVelocity, 220, 0, DrawFormat)
@@ -760,40 +760,40 @@ Partial Public Class Form1
                     If CheckBox17.Checked = True Then g.DrawString("Q(V)Charge", DrawFont, GBrushPotential, 450, 0, DrawFormat)
                     If CheckBox17.Checked = True Then g.DrawString("dQ/dt~", DrawFont, GBrushPotential2, 545, 0, DrawFormat)
                     If CheckBox17.Checked = True Then g.DrawString("Echo", DrawFont, GBrushPotential1, 560, 0, DrawFormat)
-                    If CheckBox28.Checked = True Then g.DrawString("Total Pressure∝Charge", DrawFont, GBrushSea, 450, 0, DrawFormat)
+                    If CheckBox28.Checked = True Then g.DrawString("Total Pressure∝Charge", DrawFont, GBrushTotalPressure, 450, 0, DrawFormat)
                 End If
                 '軸
-                GGx = 0 : Bb = GGx + S40 + Cells * Tl     '16pixel
-                GFFy = S20 : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
-                GFFy = S30 : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+                GGx = 0 : Bb = GGx + LeftMargin + Cells * CellWidth     '16pixel
+                GFFy = PressAxisY : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+                GFFy = VelAxisY : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
 
                 If CheckBox28.Checked = True Then '全長軸
-                    GGx = S40 : Bb = Tl * Cells + GGx
-                    GFFy = S50 : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
-                    GFFy = S50 - S60 : GGy = S50 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, GGx, GGy)
+                    GGx = LeftMargin : Bb = CellWidth * Cells + GGx
+                    GFFy = ThirdAxisY : GGy = GFFy : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+                    GFFy = ThirdAxisY - YScale : GGy = ThirdAxisY + YScale : g.DrawLine(GLineLightGray, GGx, GFFy, GGx, GGy)
 
-                    g.DrawString("time", DrawFont, GBrushSea, S40 + Tl * Cells, S50, DrawFormat)
+                    g.DrawString("time", DrawFont, GBrushTotalPressure, LeftMargin + CellWidth * Cells, ThirdAxisY, DrawFormat)
                 End If
 
                 If CheckBox15.Checked = False Then  '左固定
-                    GGx = S40 : Bb = GGx
-                    GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
-                    GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+                    GGx = LeftMargin : Bb = GGx
+                    GFFy = PressAxisY - YScale : GGy = PressAxisY + YScale : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+                    GFFy = VelAxisY - YScale : GGy = VelAxisY + YScale : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
                 End If
                 If CheckBox4.Checked = False Then  '右固定
-                    GGx = S40 + Tl * (Cells) : Bb = GGx
-                    GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
-                    GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+                    GGx = LeftMargin + CellWidth * (Cells) : Bb = GGx
+                    GFFy = PressAxisY - YScale : GGy = PressAxisY + YScale : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
+                    GFFy = VelAxisY - YScale : GGy = VelAxisY + YScale : g.DrawLine(GLineLightGray, GGx, GFFy, Bb, GGy)
                 End If
                 If Ratio <> 1 Then
-                    GGx = S40 + Tl * Border : Bb = GGx
-                    GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
-                    GFFy = S30 - S60 : GGy = S30 + S60 : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
+                    GGx = LeftMargin + CellWidth * Border : Bb = GGx
+                    GFFy = PressAxisY - YScale : GGy = PressAxisY + YScale : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
+                    GFFy = VelAxisY - YScale : GGy = VelAxisY + YScale : g.DrawLine(GLineDarkGray, GGx, GFFy, Bb, GGy)
                 End If
                 If CheckBox17.Checked = True Then
-                    GGx = S40 + Tl * QStart : Bb = GGx
-                    GFFy = S20 - S60 : GGy = S20 + S60 : g.DrawLine(GLinePotential, GGx, GFFy, Bb, GGy)
-                    GGx = GGx + Tl * QLen : Bb = GGx : g.DrawLine(GLinePotential, GGx, GFFy, Bb, GGy)
+                    GGx = LeftMargin + CellWidth * QStart : Bb = GGx
+                    GFFy = PressAxisY - YScale : GGy = PressAxisY + YScale : g.DrawLine(GLinePotential, GGx, GFFy, Bb, GGy)
+                    GGx = GGx + CellWidth * QLen : Bb = GGx : g.DrawLine(GLinePotential, GGx, GFFy, Bb, GGy)
                 End If
 
 
@@ -824,36 +824,36 @@ Partial Public Class Form1
                 ' after 839, so each frame shows the newest value of each field.
                 If Ratio <> 1 Then
                     For MC = 1 To Cells - 2
-                        GGx = S40 + MC * Tl : GFFy = GGx + Tl
+                        GGx = LeftMargin + MC * CellWidth : GFFy = GGx + CellWidth
                         If MC > Border Then
-                            Bb = S30 + UMZ(MC) * Acel3 * Ratio
-                            GGy = S30 + UMZ(MC + 1) * Acel3 * Ratio
+                            Bb = VelAxisY + UMZ(MC) * Acel3 * Ratio
+                            GGy = VelAxisY + UMZ(MC + 1) * Acel3 * Ratio
                             g.DrawLine(GLineParticleVelocity, GGx, Bb, GFFy, GGy)
                             If CheckBox16.Checked = True Then
-                                Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
-                                GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
+                                Bb = VelAxisY + FZ(MC) * Acel3 * DisplacementScale
+                                GGy = VelAxisY + FZ(MC + 1) * Acel3 * DisplacementScale
                                 g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                             End If
                         Else
-                            Bb = S30 + UMZ(MC) * Acel3
-                            GGy = S30 + UMZ(MC + 1) * Acel3
+                            Bb = VelAxisY + UMZ(MC) * Acel3
+                            GGy = VelAxisY + UMZ(MC + 1) * Acel3
                             g.DrawLine(GLineParticleVelocity, GGx, Bb, GFFy, GGy)
                             If CheckBox16.Checked = True Then
-                                Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
-                                GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
+                                Bb = VelAxisY + FZ(MC) * Acel3 * DisplacementScale
+                                GGy = VelAxisY + FZ(MC + 1) * Acel3 * DisplacementScale
                                 g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                             End If
                         End If
                     Next
                 Else
                     For MC = 1 To Cells - 2
-                        GGx = S40 + MC * Tl : GFFy = GGx + Tl
-                        Bb = S30 + UMZ(MC) * Acel3
-                        GGy = S30 + UMZ(MC + 1) * Acel3
+                        GGx = LeftMargin + MC * CellWidth : GFFy = GGx + CellWidth
+                        Bb = VelAxisY + UMZ(MC) * Acel3
+                        GGy = VelAxisY + UMZ(MC + 1) * Acel3
                         g.DrawLine(GLineParticleVelocity, GGx, Bb, GFFy, GGy)
                         If CheckBox16.Checked = True Then
-                            Bb = S30 + FZ(MC) * Acel3 * DisplacementScale
-                            GGy = S30 + FZ(MC + 1) * Acel3 * DisplacementScale
+                            Bb = VelAxisY + FZ(MC) * Acel3 * DisplacementScale
+                            GGy = VelAxisY + FZ(MC + 1) * Acel3 * DisplacementScale
                             g.DrawLine(GLineDisplacment2, GGx, Bb, GFFy, GGy)
                         End If
                     Next
@@ -863,25 +863,25 @@ Partial Public Class Form1
                     Dim Band1 As Single
                     Dim Band2 As Double
                     Band2 = 0.2
-                    GGx = S40 + Tl * 0 : Bb = GGx
-                    Ll = S60 * 1.2 : Dd = -Ll : Ll = Ll + S50 : Dd = Dd + S50
+                    GGx = LeftMargin + CellWidth * 0 : Bb = GGx
+                    Ll = YScale * 1.2 : Dd = -Ll : Ll = Ll + ThirdAxisY : Dd = Dd + ThirdAxisY
                     g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
-                    GGx = S40 + Tl * (Cells - 1) : Bb = GGx
+                    GGx = LeftMargin + CellWidth * (Cells - 1) : Bb = GGx
                     g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
                     If CheckBox21.Checked = True Then
                         Band1 = Val(TextBox19.Text)
                         'グラフポイントの表示（縦線）
                         If Band1 < Cells Then     '縦線
-                            ' Beam half-height is S60·(Acel + 0.2·pressure), mirrored about S50.
-                            ' Each point is also shifted sideways by Acel2·FZ cells. For example,
-                            ' Acel = 0.5 and pressure 1 give 0.7·|S60|.
-                            GFFy = S60 * (Acel + FM1(Band1) * Band2)
+                            ' Beam half-height is YScale·(Acel + 0.2·pressure), mirrored about
+                            ' ThirdAxisY. Each point is also shifted sideways by Acel2·FZ cells. For
+                            ' example, Acel = 0.5 and pressure 1 give 0.7·|YScale|.
+                            GFFy = YScale * (Acel + FM1(Band1) * Band2)
                             GGy = -GFFy
-                            GFFy = GFFy + S50
-                            GGy = GGy + S50
-                            GGx = S40 + Tl * (Band1) : Bb = GGx
+                            GFFy = GFFy + ThirdAxisY
+                            GGy = GGy + ThirdAxisY
+                            GGx = LeftMargin + CellWidth * (Band1) : Bb = GGx
                             g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
-                            GGx = (S40 + Tl * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
+                            GGx = (LeftMargin + CellWidth * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
                             g.DrawLine(GLineGray, GGx, GFFy, Bb, GGy)
                             If CheckBox22.Checked = True Then     '座標表示
                                 g.DrawString(TextBox22.Text, DrawFont, GBrushCharacter, GGx - TextBox22.Text.Length * 12 - 2, Ll - 10)
@@ -889,13 +889,13 @@ Partial Public Class Form1
                         End If
                         Band1 = Val(TextBox21.Text)
                         If Band1 > 0 And Band1 < Cells Then     '縦線
-                            GFFy = S60 * (Acel + FM1(Band1) * Band2)
+                            GFFy = YScale * (Acel + FM1(Band1) * Band2)
                             GGy = -GFFy
-                            GFFy = GFFy + S50
-                            GGy = GGy + S50
-                            GGx = S40 + Tl * (Band1) : Bb = GGx
+                            GFFy = GFFy + ThirdAxisY
+                            GGy = GGy + ThirdAxisY
+                            GGx = LeftMargin + CellWidth * (Band1) : Bb = GGx
                             g.DrawLine(GLineLightGray, GGx, Ll, Bb, Dd)
-                            GGx = (S40 + Tl * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
+                            GGx = (LeftMargin + CellWidth * ((Band1) + Acel2 * FZ(Band1))) : Bb = GGx
                             g.DrawLine(GLineGray, GGx, GFFy, Bb, GGy)
                             If CheckBox22.Checked = True Then     '座標表示
                                 g.DrawString(TextBox23.Text, DrawFont, GBrushCharacter, GGx - TextBox23.Text.Length * 12 - 2, Ll - 10)
@@ -903,28 +903,28 @@ Partial Public Class Form1
                         End If
                     Else
                         '右固定時ビーム
-                        GGx = S40 + Tl * (0 + Acel2 * FZ(0)) : Bb = GGx
-                        GFFy = S60 * (Acel + FM1(0) * Band2)
+                        GGx = LeftMargin + CellWidth * (0 + Acel2 * FZ(0)) : Bb = GGx
+                        GFFy = YScale * (Acel + FM1(0) * Band2)
                         GGy = -GFFy
-                        GFFy = GFFy + S50
-                        GGy = GGy + S50
+                        GFFy = GFFy + ThirdAxisY
+                        GGy = GGy + ThirdAxisY
                         g.DrawLine(GLineBlack, GGx, GFFy, Bb, GGy)
-                        GGx = S40 + Tl * ((Cells - 1) + Acel2 * FZ(Cells - 1)) : Bb = GGx
-                        GFFy = S60 * (Acel + FM1(Cells - 1) * Band2)
+                        GGx = LeftMargin + CellWidth * ((Cells - 1) + Acel2 * FZ(Cells - 1)) : Bb = GGx
+                        GFFy = YScale * (Acel + FM1(Cells - 1) * Band2)
                         GGy = -GFFy
-                        GFFy = GFFy + S50
-                        GGy = GGy + S50
+                        GFFy = GFFy + ThirdAxisY
+                        GGy = GGy + ThirdAxisY
                         g.DrawLine(GLineBlack, GGx, GFFy, Bb, GGy)
                     End If
 
                     For i = 0 To Cells - 2
-                        GGx = S40 + Tl * (i + Acel2 * FZ(i))
-                        Bb = S40 + Tl * (i + 1 + Acel2 * FZ(i + 1))
-                        GFFy = S50 + S60 * (Acel + FM1(i) * Band2)
-                        GGy = S50 + S60 * (Acel + FM1(i + 1) * Band2)
+                        GGx = LeftMargin + CellWidth * (i + Acel2 * FZ(i))
+                        Bb = LeftMargin + CellWidth * (i + 1 + Acel2 * FZ(i + 1))
+                        GFFy = ThirdAxisY + YScale * (Acel + FM1(i) * Band2)
+                        GGy = ThirdAxisY + YScale * (Acel + FM1(i + 1) * Band2)
                         g.DrawLine(GLineBlack, GGx, GFFy, Bb, GGy)
-                        GFFy = S50 - S60 * (Acel + FM1(i) * Band2)
-                        GGy = S50 - S60 * (Acel + FM1(i + 1) * Band2)
+                        GFFy = ThirdAxisY - YScale * (Acel + FM1(i) * Band2)
+                        GGy = ThirdAxisY - YScale * (Acel + FM1(i + 1) * Band2)
                         g.DrawLine(GLineBlack, GGx, GFFy, Bb, GGy)
                     Next
                 End If
@@ -941,27 +941,27 @@ Partial Public Class Form1
                 dp = Val(TextBox28.Text)
                 ' FDSum keeps the mean pressure over all Cells + 1 cells, one entry per step, for
                 ' the first TextBox28 × Cells steps. It was sized to exactly that count plus one.
-                ' Each step advances Tl·Dt/dp pixels: with dp = 2, Cells = 200 and Dt = 1, the 400
-                ' steps span 200 cells of width.
+                ' Each step advances CellWidth·Dt/dp pixels: with dp = 2, Cells = 200 and Dt = 1, the
+                ' 400 steps span 200 cells of width.
                 If CheckBox28.Checked = True Then
-                    Dim SS1 As Integer
-                    SS1 = Val(TextBox28.Text) * CSng(Cells)
-                    If Times < SS1 Then
+                    Dim SumSteps As Integer
+                    SumSteps = Val(TextBox28.Text) * CSng(Cells)
+                    If Times < SumSteps Then
                         For i = 0 To Cells
                             FDSum(Times) += FM1(i) / (Cells + 1)
                         Next
                     End If
-                    If Times < SS1 Then
-                        SS1 = Times
+                    If Times < SumSteps Then
+                        SumSteps = Times
                     End If
                     ' Starts at 1 because summing begins at Times = 1, so FDSum(0) is never
                     ' filled.
-                    For i = 1 To SS1 - 2
-                        Bb = S40 + i / dp * Tl * Dt
-                        GGx = Bb + 1 / dp * Tl * Dt
-                        GFFy = S50 + FDSum(i) * Acel3
-                        GGy = S50 + FDSum(i + 1) * Acel3
-                        g.DrawLine(GLineSea, Bb, GFFy, GGx, GGy)
+                    For i = 1 To SumSteps - 2
+                        Bb = LeftMargin + i / dp * CellWidth * Dt
+                        GGx = Bb + 1 / dp * CellWidth * Dt
+                        GFFy = ThirdAxisY + FDSum(i) * Acel3
+                        GGy = ThirdAxisY + FDSum(i + 1) * Acel3
+                        g.DrawLine(GLineTotalPressure, Bb, GFFy, GGx, GGy)
                     Next
                 End If
 
@@ -973,25 +973,25 @@ Partial Public Class Form1
                         FZp(Times) += FM1(i) / (QLen + 1)
                     Next
                     ' Steps before ddx are not drawn. The trace starts at the left margin and
-                    ' moves Tl·Dt pixels per step.
+                    ' moves CellWidth·Dt pixels per step.
                     If Times > ddx + 1 Then
                         For i = ddx To Times - 1
-                            Bb = S40 + (i - ddx) * Tl * Dt
-                            GGx = Bb + Tl * Dt
-                            GFFy = S20 + FZp(i) * Acel3
-                            GGy = S20 + FZp(i + 1) * Acel3
+                            Bb = LeftMargin + (i - ddx) * CellWidth * Dt
+                            GGx = Bb + CellWidth * Dt
+                            GFFy = PressAxisY + FZp(i) * Acel3
+                            GGy = PressAxisY + FZp(i + 1) * Acel3
                             g.DrawLine(GLinePotential, Bb, GFFy, GGx, GGy)
                             ' The guards keep i - 2 and i - 6 at 1 or more. This curve is the
                             ' one-step change of the charge scaled by QLen / 3. The next one is
                             ' the five-step change scaled by QLen / 24.
                             If i > 2 Then   '2Pixel以降
-                                GFFy = S20 + QLen * (FZp(i - 1) - FZp(i - 2)) * Acel3 / 3
-                                GGy = S20 + QLen * (FZp(i) - FZp(i - 1)) * Acel3 / 3
+                                GFFy = PressAxisY + QLen * (FZp(i - 1) - FZp(i - 2)) * Acel3 / 3
+                                GGy = PressAxisY + QLen * (FZp(i) - FZp(i - 1)) * Acel3 / 3
                                 g.DrawLine(GLinePotential2, Bb, GFFy, GGx, GGy)
                             End If
                             If i > 6 Then   '6Pixel以降
-                                GFFy = S20 + QLen * (FZp(i - 1) - FZp(i - 6)) / 12 * Acel3 / 2
-                                GGy = S20 + QLen * (FZp(i) - FZp(i - 5)) / 12 * Acel3 / 2
+                                GFFy = PressAxisY + QLen * (FZp(i - 1) - FZp(i - 6)) / 12 * Acel3 / 2
+                                GGy = PressAxisY + QLen * (FZp(i) - FZp(i - 5)) / 12 * Acel3 / 2
                                 g.DrawLine(GLinePotential1, Bb, GFFy, GGx, GGy)
                             End If
                         Next
@@ -1000,24 +1000,24 @@ Partial Public Class Form1
 
                 If Ratio <> 1 Then
                     For MC = 1 To Cells - 2
-                        GGx = S40 + (MC + 1) * Tl : GFFy = GGx + Tl
+                        GGx = LeftMargin + (MC + 1) * CellWidth : GFFy = GGx + CellWidth
                         If MC > Border Then              'Pressure
-                            Bb = S20 + FM1(MC) * Acel3 / Ratio
-                            GGy = S20 + FM1(MC + 1) * Acel3 / Ratio
+                            Bb = PressAxisY + FM1(MC) * Acel3 / Ratio
+                            GGy = PressAxisY + FM1(MC + 1) * Acel3 / Ratio
                         Else
-                            Bb = S20 + FM1(MC) * Acel3
-                            GGy = S20 + FM1(MC + 1) * Acel3
+                            Bb = PressAxisY + FM1(MC) * Acel3
+                            GGy = PressAxisY + FM1(MC + 1) * Acel3
                         End If
-                        ' Subtracting Tl puts each pressure point at MC·Tl, the same x as the
-                        ' velocity drawn above.
-                        g.DrawLine(GLinePress, GGx - Tl, Bb, GFFy - Tl, GGy)
+                        ' Subtracting CellWidth puts each pressure point at MC·CellWidth, the same x as
+                        ' the velocity drawn above.
+                        g.DrawLine(GLinePress, GGx - CellWidth, Bb, GFFy - CellWidth, GGy)
                     Next
                 Else
                     For MC = 1 To Cells - 2
-                        GGx = S40 + (MC + 1) * Tl : GFFy = GGx + Tl
-                        Bb = S20 + FM1(MC) * Acel3
-                        GGy = S20 + FM1(MC + 1) * Acel3
-                        g.DrawLine(GLinePress, GGx - Tl, Bb, GFFy - Tl, GGy)
+                        GGx = LeftMargin + (MC + 1) * CellWidth : GFFy = GGx + CellWidth
+                        Bb = PressAxisY + FM1(MC) * Acel3
+                        GGy = PressAxisY + FM1(MC + 1) * Acel3
+                        g.DrawLine(GLinePress, GGx - CellWidth, Bb, GFFy - CellWidth, GGy)
                     Next
                 End If
 
@@ -1034,71 +1034,71 @@ Partial Public Class Form1
                         ' Spreads from copies of the pre-step fields. The centre cell keeps 1 -
                         ' 2·Source of its old value. Cells one away receive 0.7·Source and cells
                         ' two away 0.3·Source. A Source above 0.5 makes the centre share negative.
-                        Array.Copy(UMZ, 0, Constr1, 0, Cells + 1) 'UMZ⇒Constr1
-                        Array.Copy(FM1, 0, Constr1f, 0, Cells + 1) 'FM1⇒Constr1f
+                        Array.Copy(UMZ, 0, UMZCopy, 0, Cells + 1) 'UMZ⇒UMZCopy
+                        Array.Copy(FM1, 0, FM1Copy, 0, Cells + 1) 'FM1⇒FM1Copy
                         Array.Clear(UMZ, 0, Cells + 1)
                         Array.Clear(FM1, 0, Cells + 1)
                         For i = 0 To Cells
                             If i = 0 Then
                                 ' Cell 0 has no left neighbours, so the shares meant for them are
                                 ' added again to cells 1 and 2.
-                                UMZ(2) += 0.3 * Source * Constr1(0)
-                                UMZ(1) += 0.7 * Source * Constr1(0)
-                                UMZ(1) += 0.7 * Source * Constr1(0)
-                                UMZ(2) += 0.3 * Source * Constr1(0)
-                                UMZ(i) = (1 - 2 * Source) * Constr1(0)
-                                FM1(2) += 0.3 * Source * Constr1f(0)
-                                FM1(1) += 0.7 * Source * Constr1f(0)
-                                FM1(1) += 0.7 * Source * Constr1f(0)
-                                FM1(2) += 0.3 * Source * Constr1f(0)
-                                FM1(0) = (1 - 2 * Source) * Constr1f(0)
+                                UMZ(2) += 0.3 * Source * UMZCopy(0)
+                                UMZ(1) += 0.7 * Source * UMZCopy(0)
+                                UMZ(1) += 0.7 * Source * UMZCopy(0)
+                                UMZ(2) += 0.3 * Source * UMZCopy(0)
+                                UMZ(i) = (1 - 2 * Source) * UMZCopy(0)
+                                FM1(2) += 0.3 * Source * FM1Copy(0)
+                                FM1(1) += 0.7 * Source * FM1Copy(0)
+                                FM1(1) += 0.7 * Source * FM1Copy(0)
+                                FM1(2) += 0.3 * Source * FM1Copy(0)
+                                FM1(0) = (1 - 2 * Source) * FM1Copy(0)
 
                             ElseIf i = 1 Then
-                                UMZ(1) += 0.3 * Source * Constr1(1)
-                                UMZ(0) += 0.7 * Source * Constr1(1)
-                                UMZ(2) += 0.7 * Source * Constr1(1)
-                                UMZ(3) += 0.3 * Source * Constr1(1)
-                                UMZ(1) += (1 - 2 * Source) * Constr1(1)
-                                FM1(1) += 0.3 * Source * Constr1f(1)
-                                FM1(0) += 0.7 * Source * Constr1f(1)
-                                FM1(2) += 0.7 * Source * Constr1f(1)
-                                FM1(3) += 0.3 * Source * Constr1f(1)
-                                FM1(1) += (1 - 2 * Source) * Constr1f(1)
+                                UMZ(1) += 0.3 * Source * UMZCopy(1)
+                                UMZ(0) += 0.7 * Source * UMZCopy(1)
+                                UMZ(2) += 0.7 * Source * UMZCopy(1)
+                                UMZ(3) += 0.3 * Source * UMZCopy(1)
+                                UMZ(1) += (1 - 2 * Source) * UMZCopy(1)
+                                FM1(1) += 0.3 * Source * FM1Copy(1)
+                                FM1(0) += 0.7 * Source * FM1Copy(1)
+                                FM1(2) += 0.7 * Source * FM1Copy(1)
+                                FM1(3) += 0.3 * Source * FM1Copy(1)
+                                FM1(1) += (1 - 2 * Source) * FM1Copy(1)
 
                             ElseIf i = Cells - 1 Then
-                                UMZ(Cells - 3) += 0.3 * Source * Constr1(Cells - 1)
-                                UMZ(Cells - 2) += 0.7 * Source * Constr1(Cells - 1)
-                                UMZ(Cells) += 0.7 * Source * Constr1(Cells - 1)
-                                UMZ(Cells - 1) += 0.3 * Source * Constr1(Cells - 1)
-                                UMZ(Cells - 1) += (1 - 2 * Source) * Constr1(Cells - 1)
-                                FM1(Cells - 3) += 0.3 * Source * Constr1f(Cells - 1)
-                                FM1(Cells - 2) += 0.7 * Source * Constr1f(Cells - 1)
-                                FM1(Cells) += 0.7 * Source * Constr1f(Cells - 1)
-                                FM1(Cells - 1) += 0.3 * Source * Constr1f(Cells - 1)
-                                FM1(Cells - 1) += (1 - 2 * Source) * Constr1f(Cells - 1)
+                                UMZ(Cells - 3) += 0.3 * Source * UMZCopy(Cells - 1)
+                                UMZ(Cells - 2) += 0.7 * Source * UMZCopy(Cells - 1)
+                                UMZ(Cells) += 0.7 * Source * UMZCopy(Cells - 1)
+                                UMZ(Cells - 1) += 0.3 * Source * UMZCopy(Cells - 1)
+                                UMZ(Cells - 1) += (1 - 2 * Source) * UMZCopy(Cells - 1)
+                                FM1(Cells - 3) += 0.3 * Source * FM1Copy(Cells - 1)
+                                FM1(Cells - 2) += 0.7 * Source * FM1Copy(Cells - 1)
+                                FM1(Cells) += 0.7 * Source * FM1Copy(Cells - 1)
+                                FM1(Cells - 1) += 0.3 * Source * FM1Copy(Cells - 1)
+                                FM1(Cells - 1) += (1 - 2 * Source) * FM1Copy(Cells - 1)
 
                             ElseIf i = Cells Then
-                                UMZ(Cells - 2) += 0.3 * Source * Constr1(Cells)
-                                UMZ(Cells - 1) += 0.7 * Source * Constr1(Cells)
-                                UMZ(Cells - 1) += 0.7 * Source * Constr1(Cells)
-                                UMZ(Cells - 2) += 0.3 * Source * Constr1(Cells)
-                                UMZ(Cells) += (1 - 2 * Source) * Constr1(Cells)
-                                FM1(Cells - 2) += 0.3 * Source * Constr1f(Cells)
-                                FM1(Cells - 1) += 0.7 * Source * Constr1f(Cells)
-                                FM1(Cells - 1) += 0.7 * Source * Constr1f(Cells)
-                                FM1(Cells - 2) += 0.3 * Source * Constr1f(Cells)
-                                FM1(Cells) += (1 - 2 * Source) * Constr1f(Cells)
+                                UMZ(Cells - 2) += 0.3 * Source * UMZCopy(Cells)
+                                UMZ(Cells - 1) += 0.7 * Source * UMZCopy(Cells)
+                                UMZ(Cells - 1) += 0.7 * Source * UMZCopy(Cells)
+                                UMZ(Cells - 2) += 0.3 * Source * UMZCopy(Cells)
+                                UMZ(Cells) += (1 - 2 * Source) * UMZCopy(Cells)
+                                FM1(Cells - 2) += 0.3 * Source * FM1Copy(Cells)
+                                FM1(Cells - 1) += 0.7 * Source * FM1Copy(Cells)
+                                FM1(Cells - 1) += 0.7 * Source * FM1Copy(Cells)
+                                FM1(Cells - 2) += 0.3 * Source * FM1Copy(Cells)
+                                FM1(Cells) += (1 - 2 * Source) * FM1Copy(Cells)
                             Else
-                                UMZ(i - 2) += 0.3 * Source * Constr1(i)
-                                UMZ(i - 1) += 0.7 * Source * Constr1(i)
-                                UMZ(i + 1) += 0.7 * Source * Constr1(i)
-                                UMZ(i + 2) += 0.3 * Source * Constr1(i)
-                                UMZ(i) += (1 - 2 * Source) * Constr1(i)
-                                FM1(i - 2) += 0.3 * Source * Constr1f(i)
-                                FM1(i - 1) += 0.7 * Source * Constr1f(i)
-                                FM1(i + 1) += 0.7 * Source * Constr1f(i)
-                                FM1(i + 2) += 0.3 * Source * Constr1f(i)
-                                FM1(i) += (1 - 2 * Source) * Constr1f(i)
+                                UMZ(i - 2) += 0.3 * Source * UMZCopy(i)
+                                UMZ(i - 1) += 0.7 * Source * UMZCopy(i)
+                                UMZ(i + 1) += 0.7 * Source * UMZCopy(i)
+                                UMZ(i + 2) += 0.3 * Source * UMZCopy(i)
+                                UMZ(i) += (1 - 2 * Source) * UMZCopy(i)
+                                FM1(i - 2) += 0.3 * Source * FM1Copy(i)
+                                FM1(i - 1) += 0.7 * Source * FM1Copy(i)
+                                FM1(i + 1) += 0.7 * Source * FM1Copy(i)
+                                FM1(i + 2) += 0.3 * Source * FM1Copy(i)
+                                FM1(i) += (1 - 2 * Source) * FM1Copy(i)
                             End If
                         Next
                     Else
@@ -1140,14 +1140,14 @@ Partial Public Class Form1
                         Button1.BackColor = Color.Green
                         Button1.Text = "開始"
                         MsgBox("計算最大値を超えました。", MsgBoxStyle.OkOnly, "注意")
-                        GoTo exit_CH3_3
+                        GoTo EndCalc
 
                     End If
                 Next
             Loop
         End If
 
-exit_CH3_3:
+EndCalc:
         ' Reached on every exit, including an overflow stop and a call that never enters the loop.
         bOnCalc = False
     End Sub
