@@ -86,8 +86,7 @@ Partial Public Class Form1
     ''' clamped to min..max, even for keys that do not step it.
     ''' </summary>
     Public Function KeyUpDownChangeTextData(ByVal s As String, ByVal eKey As Integer, ByVal min As Double, ByVal max As Double, ByVal incS As Double, ByVal incL As Double) As String
-        Dim ss As String
-        Dim v As New Double
+        Dim v As Double
         ' Only Shift on its own leaves the text untouched; Shift combined with Ctrl or Alt still
         ' steps.
         If Control.ModifierKeys = Keys.Shift Then
@@ -96,13 +95,13 @@ Partial Public Class Form1
 
         ' Val reads only the leading numeric part, so empty or non-numeric text starts from 0.
         v = Val(s)
-        If eKey = 38 Then   'key up
+        If eKey = Keys.Up Then
             v += incS
-        ElseIf eKey = 40 Then   'key down
+        ElseIf eKey = Keys.Down Then
             v -= incS
-        ElseIf eKey = 33 Or eKey = 39 Then  'key pageUp or right
+        ElseIf eKey = Keys.PageUp Or eKey = Keys.Right Then
             v += incL
-        ElseIf eKey = 34 Or eKey = 37 Then     'key pageDown or left
+        ElseIf eKey = Keys.PageDown Or eKey = Keys.Left Then
             v -= incL
         End If
 
@@ -113,13 +112,9 @@ Partial Public Class Form1
         ' The length check keeps Mid from being called with start 0 on empty text. A trailing
         ' point is kept so typing can continue, e.g. "2." with incS 1 and key up gives "3.".
         If Len(s) > 0 AndAlso Mid(s, Len(s), 1) = "." Then
-            ss = Trim$(Val(v)) + "."
+            Return Trim$(v) + "."
         Else
-            ss = Trim$(Val(v))
+            Return Trim$(v)
         End If
-
-        KeyUpDownChangeTextData = ss
-
-        Exit Function
     End Function
 End Class
