@@ -113,7 +113,7 @@ Partial Public Class Form1
                 ' next CR. For "Total =,250" the count is 250.
                 Sdata = Mid(Sdata, InStr(Sdata, "Total =,") + 8)
                 Sval = Mid(Sdata, 1, InStr(Sdata, vbCr) - 1)
-                Dim Total_strage As Integer = CInt(Val(Sval))
+                Dim Total_strage As Integer = Val(Sval)
 
                 ' "F()=," is 5 characters. For a count of 3, the line "F()=,1,2,3" fills
                 ' FExt(0..2): the loop reads 1 and 2 as comma-terminated values, and 3 runs to the

@@ -293,28 +293,16 @@ Err1:
         bStartUp = False
     End Sub
     Function ColortoString(ByVal C As Color) As String
-        Dim s As String
-        Dim a, r, g, b As Byte
-        a = C.A
-        r = C.R
-        g = C.G
-        b = C.B
         ' Each channel is zero-padded to three digits, so the text is always 15 characters long.
         ' Opaque red becomes "255|255|000|000".
-        s = Format(a, "000") & "|" & Format(r, "000") & "|" & Format(g, "000") & "|" & Format(b, "000")
-        ColortoString = s
+        Return Format(C.A, "000") & "|" & Format(C.R, "000") & "|" & Format(C.G, "000") & "|" & Format(C.B, "000")
     End Function
     ''' <summary>
     ''' This writes the same format as the function above. Change both together, or StringToColor
     ''' will misread the output of one of them.
     ''' </summary>
     Sub ColortoString(ByVal C As Color, ByRef s As String)
-        Dim a, r, g, b As Byte
-        a = C.A
-        r = C.R
-        g = C.G
-        b = C.B
-        s = Format(a, "000") & "|" & Format(r, "000") & "|" & Format(g, "000") & "|" & Format(b, "000")
+        s = Format(C.A, "000") & "|" & Format(C.R, "000") & "|" & Format(C.G, "000") & "|" & Format(C.B, "000")
     End Sub
     Sub StringToColor(ByVal s As String, ByRef C As Color)
         Dim a, r, g, b As Byte

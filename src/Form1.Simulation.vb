@@ -22,7 +22,7 @@ Partial Public Class Form1
         Period = Val(TextBox2.Text)
         Cells = Val(TextBox3.Text)
         Border = Val(TextBox12.Text)
-        Ratio = CSng(Val(TextBox11.Text))
+        Ratio = Val(TextBox11.Text)
         WaveWidth = Val(TextBox4.Text)
         W = Val(TextBox5.Text)
         Wn = Val(TextBox6.Text)
@@ -41,7 +41,7 @@ Partial Public Class Form1
             ' A charge window reaching past Cells is replaced by the two cells Cells - 2 and Cells
             ' - 1, so the charge sum stays inside the arrays.
             If Cells < QStart + QLen Then
-                QStart = CInt(Cells - 2)
+                QStart = Cells - 2
                 QLen = 1
             End If
         End If
@@ -206,8 +206,7 @@ Partial Public Class Form1
         Dt = Val(TextBox1.Text)
         ' An upper bound of Cells + 1 gives one spare slot past the last cell. The velocity shift
         ' below reads it.
-        Dim FM1(), UMZCopy(), FM1Copy(), FMZ(), UMZ(), FZ() As Double
-        ReDim FMZ(Cells + 1)
+        Dim FM1(), UMZCopy(), FM1Copy(), UMZ(), FZ() As Double
         ReDim FM1(Cells + 1)
         Dim FDSum(CInt(Val(TextBox28.Text) * Cells + 1)) As Double
         ReDim UMZ(Cells + 1), UMZCopy(Cells + 1), FM1Copy(Cells + 1), FZ(Cells + 1)
@@ -945,7 +944,7 @@ Partial Public Class Form1
                 ' 400 steps span 200 cells of width.
                 If CheckBox28.Checked = True Then
                     Dim SumSteps As Integer
-                    SumSteps = Val(TextBox28.Text) * CSng(Cells)
+                    SumSteps = Val(TextBox28.Text) * Cells
                     If Times < SumSteps Then
                         For i = 0 To Cells
                             FDSum(Times) += FM1(i) / (Cells + 1)
