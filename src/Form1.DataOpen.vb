@@ -1,10 +1,3 @@
-Imports FDTD1.Form1
-Imports System.Drawing.Drawing2D
-Imports System.Drawing.Imaging
-Imports System.Runtime.InteropServices
-Imports System.Drawing
-Imports System.Text
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

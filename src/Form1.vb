@@ -1,7 +1,5 @@
 Option Explicit On
 
-Imports System.Math
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
