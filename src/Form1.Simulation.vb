@@ -615,7 +615,7 @@ Partial Public Class Form1
                     ' frame.
                     Try
                         Dim r As New Rectangle(x, y, width, height)
-                        Dim img As Image = CapterImage(r)
+                        Dim img As Image = CaptureImage(r)
                         'ファイル名に通し番号を4桁で付加する
                         FrameFile = AnimeFileName & "dt" & Format(Times, "0000") & ".Jpg"
                         ' Frames are named with a four-digit step count, e.g. step 7 gives
@@ -1160,7 +1160,7 @@ EndCalc:
     ''' <summary>
     ''' Copies the screen rectangle r into a new image, for frame export.
     ''' </summary>
-    Private Function CapterImage(ByVal r As Rectangle) As Image
+    Private Function CaptureImage(ByVal r As Rectangle) As Image
         Dim bm As New Bitmap(r.Width, r.Height)
         Using g As Graphics = Graphics.FromImage(bm)
             g.CopyFromScreen(r.Location, Point.Empty, r.Size)
